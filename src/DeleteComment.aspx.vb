@@ -1,0 +1,58 @@
+Imports System
+Imports Microsoft.VisualBasic
+Imports System.Linq
+Imports System.Web
+Imports System.Web.UI
+Imports System.Web.UI.WebControls
+
+Imports System.Data.SqlClient
+Imports System.Data
+Imports System.Configuration
+Imports System.Data.OleDb
+
+Public Class DeleteComment
+    Inherits System.Web.UI.Page
+
+    Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+
+        'the argument that will pass through the url will be the
+        ' comment id
+
+        Dim RedirectUrl As String = String.Empty
+        If Request.Params("ID") = "" Then
+            Response.Redirect("Profile.aspx?User=" & User.Identity.Name)
+        End If
+
+        If Not IsPostBack Then
+            RedirectUrl = Request.UrlReferrer.ToString()
+        End If
+
+        'grab the comment id passed to us in the url
+        Dim commentGUID As String = Request.QueryString("ID")
+        'add db reference
+        Dim connection As New OleDbConnection(ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
+        'delete query for the comment
+        Dim sqlCommand As String = "DELETE from COMMENT where COMM_ID=@f1 "
+
+        Dim a_command As New OleDbCommand(sqlCommand, connection)
+        a_command.CommandType = CommandType.Text
+
+        'add the parameters correctly to prevent sql injection
+        a_command.Parameters.AddWithValue("@f1", commentGUID)
+
+        'open a connection to the db and execute the diretly with the params
+        connection.Open()
+        a_command.ExecuteNonQuery()
+
+        'close connection, dispose of objects
+        a_command.Dispose()
+        connection.Close()
+        connection.Dispose()
+
+        'redirect back
+        Response.Redirect(RedirectUrl)
+
+
+    End Sub
+
+End Class

@@ -1,0 +1,118 @@
+Imports System
+Imports Microsoft.VisualBasic
+Imports System.Linq
+Imports System.Web
+Imports System.Web.UI
+Imports System.Web.UI.WebControls
+Imports System.Data.SqlClient
+Imports System.Data
+Imports System.Configuration
+Imports System.Data.OleDb
+
+Public Class DeleteRating
+    Inherits System.Web.UI.Page
+
+    Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+
+        'the argument that will pass through the url will be the
+        ' rating id
+
+        Dim RedirectUrl As String = String.Empty
+        If Request.Params("ID") = "" Then
+            Response.Redirect("Profile.aspx?User=" & User.Identity.Name)
+        End If
+
+        If Not IsPostBack Then
+            RedirectUrl = Request.UrlReferrer.ToString()
+        End If
+
+        Dim commentGUID As String = Request.QueryString("ID")
+
+        'get the recipe id from the rating that we are deleting, which must then be passed to the statistics tables
+        'check that the rating exists and grab the recipeID in the process
+        Dim passCon As New OleDbConnection(ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
+        Dim passLogin As String = "SELECT * FROM RATING WHERE RATING_ID=@f1"
+
+        Dim isMemberCom As New OleDbCommand(passLogin, passCon)
+        isMemberCom.CommandType = CommandType.Text
+        isMemberCom.Parameters.AddWithValue("@f1", Request.Params("ID"))
+        passCon.Open()
+        Dim r_isMember As OleDbDataReader = isMemberCom.ExecuteReader()
+        Dim recipe_id As String = ""
+
+        If r_isMember.HasRows Then
+            r_isMember.Read()
+            If Not IsDBNull(r_isMember.Item("RECIPE_ID")) Then
+                recipe_id = r_isMember.Item("RECIPE_ID")
+            End If
+
+        End If
+
+        'close connection, dispose of objects
+        isMemberCom.Dispose()
+        passCon.Close()
+        passCon.Dispose()
+
+
+        Dim connection As New OleDbConnection(ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
+        Dim sqlCommand As String = "DELETE from RATING where RATING_ID=@f1"
+        Dim a_command As New OleDbCommand(sqlCommand, connection)
+        a_command.CommandType = CommandType.Text
+        a_command.Parameters.AddWithValue("@f1", commentGUID)
+        connection.Open()
+        a_command.ExecuteNonQuery()
+        a_command.Dispose()
+        connection.Close()
+        connection.Dispose()
+
+
+
+        'get the total average rating for the recipe in question
+        Dim relationCon As New OleDbConnection(ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
+        Dim relationLogin As String = "SELECT * FROM STAT_TOTAL_AVG_RATING WHERE RECIPE_ID=@f1"
+
+        Dim relationCommand As New OleDbCommand(relationLogin, relationCon)
+        relationCommand.CommandType = CommandType.Text
+        relationCommand.Parameters.AddWithValue("@f1", recipe_id)
+        relationCon.Open()
+        Dim relationDR As OleDbDataReader = relationCommand.ExecuteReader()
+
+        Dim avgRating As String = ""
+        Dim totRating As String = ""
+        If relationDR.HasRows Then
+            relationDR.Read()
+            If Not IsDBNull(relationDR.Item("TotalRatings")) Then
+                totRating = relationDR.Item("TotalRatings")
+            End If
+            If Not IsDBNull(relationDR.Item("AverageRating")) Then
+                avgRating = relationDR.Item("AverageRating")
+            End If
+        End If
+
+        'close connection, dispose of objects
+        relationCommand.Dispose()
+        relationCon.Close()
+        relationCon.Dispose()
+
+        Dim updateCon As New OleDbConnection(ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
+        Dim updateLogin As String = "UPDATE RECIPE SET REC_STARS=@f1,REC_STARSTIMES=@f2 WHERE REC_ID=@f3"
+
+        Dim updateCommand As New OleDbCommand(updateLogin, updateCon)
+        updateCommand.CommandType = CommandType.Text
+        updateCommand.Parameters.AddWithValue("@f1", Val(avgRating))
+        updateCommand.Parameters.AddWithValue("@f2", Val(totRating))
+        updateCommand.Parameters.AddWithValue("@f3", recipe_id)
+        updateCon.Open()
+
+        updateCommand.ExecuteNonQuery()
+
+        updateCon.Close()
+        updateCon.Dispose()
+
+        'redirect back
+        Response.Redirect(RedirectUrl)
+
+
+    End Sub
+
+End Class
