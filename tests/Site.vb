@@ -8,6 +8,7 @@ Imports System.Text.RegularExpressions
 Public Class Browser
     Public Const Root As String = "http://127.0.0.1:8080/"
     Private ReadOnly client As New HttpClient(New HttpClientHandler With {.CookieContainer = New CookieContainer()})
+    Private Const Content As String = "ctl00$MainContent$"
     Public Property Url As String = Root
     Public Property Html As String = ""
 
@@ -20,18 +21,54 @@ Public Class Browser
         Return browser
     End Function
 
+    Public Sub New()
+        client.DefaultRequestHeaders.UserAgent.ParseAdd("Mozilla/5.0 (X11; Linux x86_64) AppleWebKit/537.36 (KHTML, like Gecko) Chrome/120.0 Safari/537.36")
+    End Sub
+
+    ' Posts the form with the given names and values; a name of the page's content needs no prefix.
+    Public Function Submit(ParamArray namesAndValues As String()) As String
+        Dim fields As New Dictionary(Of String, String)
+        For i As Integer = 0 To namesAndValues.Length - 1 Step 2
+            Dim name As String = namesAndValues(i)
+            fields(If(name.StartsWith("__") OrElse name.StartsWith("ctl00$"), name, Content & name)) = namesAndValues(i + 1)
+        Next
+        Return Post(fields)
+    End Function
+
+    ' Sends the photo in the named upload field, with the named button.
+    Public Function Upload(field As String, button As String) As String
+        Return Post(New Dictionary(Of String, String) From {{Content & button, "Upload"}}, Tuple.Create(Content & field, Photo))
+    End Function
+
     Public Function Open(path As String) As String
         Return Send(New HttpRequestMessage(HttpMethod.Get, New Uri(New Uri(Url), path)))
     End Function
 
-    ' Posts the current page's form with its hidden fields and the given ones; a file is sent as
-    ' the value of the field named in the tuple.
+    ' Posts the current page's form as a browser does: its hidden and text fields, checked boxes,
+    ' text areas and chosen options, then the given fields over them; a file goes in the field that
+    ' the tuple names.
     Public Function Post(fields As Dictionary(Of String, String), Optional file As Tuple(Of String, Byte()) = Nothing) As String
-        Dim form As New MultipartFormDataContent()
-        For Each hidden As Match In Regex.Matches(Html, "<input type=""hidden"" name=""([^""]+)"" id=""[^""]*"" value=""([^""]*)""")
-            If Not fields.ContainsKey(hidden.Groups(1).Value) Then form.Add(New StringContent(WebUtility.HtmlDecode(hidden.Groups(2).Value)), hidden.Groups(1).Value)
+        Dim posted As New Dictionary(Of String, String)
+        For Each input As Match In Regex.Matches(Html, "<input [^>]*>")
+            Dim attributes As Dictionary(Of String, String) = Regex.Matches(input.Value, "(\w+)=""([^""]*)""").ToDictionary(Function(a) a.Groups(1).Value, Function(a) WebUtility.HtmlDecode(a.Groups(2).Value))
+            Dim type As String = attributes.GetValueOrDefault("type", "text")
+            If {"hidden", "text", "password"}.Contains(type) OrElse attributes.ContainsKey("checked") AndAlso type <> "submit" Then
+                posted(attributes("name")) = attributes.GetValueOrDefault("value", If(type = "checkbox", "on", ""))
+            End If
+        Next
+        For Each area As Match In Regex.Matches(Html, "<textarea name=""([^""]+)""[^>]*>(.*?)</textarea>", RegexOptions.Singleline)
+            posted(area.Groups(1).Value) = WebUtility.HtmlDecode(area.Groups(2).Value.TrimStart(ControlChars.Cr, ControlChars.Lf))
+        Next
+        For Each list As Match In Regex.Matches(Html, "<select name=""([^""]+)""[^>]*>(.*?)</select>", RegexOptions.Singleline)
+            Dim chosen As Match = Regex.Match(list.Groups(2).Value, "<option selected=""selected"" value=""([^""]*)""")
+            If Not chosen.Success Then chosen = Regex.Match(list.Groups(2).Value, "<option [^>]*value=""([^""]*)""")
+            If chosen.Success Then posted(list.Groups(1).Value) = WebUtility.HtmlDecode(chosen.Groups(1).Value)
         Next
         For Each field In fields
+            posted(field.Key) = field.Value
+        Next
+        Dim form As New MultipartFormDataContent()
+        For Each field In posted
             form.Add(New StringContent(field.Value), field.Key)
         Next
         If file IsNot Nothing Then form.Add(New ByteArrayContent(file.Item2), file.Item1, "photo.jpg")
@@ -44,7 +81,7 @@ Public Class Browser
         Dim response As HttpResponseMessage = client.Send(request)
         Url = response.RequestMessage.RequestUri.ToString()
         Html = response.Content.ReadAsStringAsync().Result
-        Assert.True(response.IsSuccessStatusCode, $"{CInt(response.StatusCode)} at {Url}: {Html}")
+        Assert.True(response.IsSuccessStatusCode, $"{CInt(response.StatusCode)} at {Url}: {Regex.Match(Html, "exceptionMessage"">.{0,1500}", RegexOptions.Singleline).Value}")
         Return Html
     End Function
 
@@ -55,10 +92,11 @@ End Class
 
 ' The site's database, read and written through the sqlite3 command.
 Public Module Db
-    Private ReadOnly file As String = Path.Combine(AppContext.BaseDirectory, "..", "..", "..", "..", "src", "App_Data", "recipe.db")
+    Public ReadOnly SiteFolder As String = Path.GetFullPath(Path.Combine(AppContext.BaseDirectory, "..", "..", "..", "..", "src"))
+    Private ReadOnly file As String = Path.Combine(SiteFolder, "App_Data", "recipe.db")
 
     Public Function Query(sql As String) As String
-        Dim start As New ProcessStartInfo("sqlite3", {file, sql}) With {.RedirectStandardOutput = True}
+        Dim start As New ProcessStartInfo("sqlite3", {"-cmd", ".timeout 10000", file, sql}) With {.RedirectStandardOutput = True}
         Using process As Process = Process.Start(start)
             Dim output As String = process.StandardOutput.ReadToEnd()
             process.WaitForExit()

@@ -83,8 +83,21 @@ Namespace Global.System.Data.OleDb
             Return command
         End Function
 
+        ' The rows are read at once, so that no open reader holds a SQLite transaction: Jet's readers
+        ' do not keep others (or the same connection's later writes) waiting.
         Public Function ExecuteReader() As OleDbDataReader
-            Return New OleDbDataReader(Build().ExecuteReader())
+            Dim table As New DataTable()
+            Using reader As DbDataReader = Build().ExecuteReader()
+                For i As Integer = 0 To reader.FieldCount - 1
+                    table.Columns.Add(reader.GetName(i), GetType(Object))
+                Next
+                While reader.Read()
+                    Dim values(reader.FieldCount - 1) As Object
+                    reader.GetValues(values)
+                    table.Rows.Add(values)
+                End While
+            End Using
+            Return New OleDbDataReader(table.CreateDataReader())
         End Function
 
         Public Function ExecuteNonQuery() As Integer
