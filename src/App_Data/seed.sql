@@ -22,7 +22,7 @@ INSERT INTO RECIPE (REC_ID, REC_NAME, TYPE_ID, REC_STARS, REC_SERVES, REC_TIME, 
   (1, 'Bacon Wrapped Dates', 1, 4, 4, 20, 'Sweet dates wrapped in crisp bacon.', '', '2026-01-10', 2, 'ui/noImage.jpg', 2),
   (2, 'Bacon and Potato Soup', 2, 3, 6, 45, 'A thick soup with smoky bacon.', '', '2026-02-11', 2, 'ui/noImage.jpg', 1),
   (3, 'Spaghetti Carbonara', 3, 5, 2, 25, 'Pasta with eggs, cheese and bacon.', '', '2026-03-12', 1, 'ui/noImage.jpg', 2),
-  (4, 'Maple Glazed Bacon Chops', 4, 4, 4, 60, 'Pork chops with a maple bacon glaze.', '', '2026-04-13', 1, 'ui/noImage.jpg', 1),
+  (4, 'Maple Glazed Bacon Chops', 4, 3, 4, 60, 'Pork chops with a maple bacon glaze.', '', '2026-04-13', 1, 'ui/noImage.jpg', 2),
   (5, 'Chocolate Bacon Brownies', 5, 2, 8, 50, 'Brownies topped with candied bacon.', '', '2026-05-14', 3, 'ui/noImage.jpg', 1),
   (6, 'Bacon Cheese Bites', 1, 3, 6, 15, 'Little bites of cheese and bacon.', '', '2026-06-15', 2, 'ui/noImage.jpg', 1);
 
@@ -40,10 +40,10 @@ INSERT INTO METHOD (REC_ID, METHOD_DESC, METHOD_TEMP) VALUES (1, 'Wrap each date
 INSERT INTO GALLERY (RECIPE_ID, GALLERY_PATH, GALLERY_SIZE, GALLERY_WIDTH, GALLERY_HEIGHT, GALLERY_TEMP, GALLERY_MAIN) VALUES
   (1, 'ui/noImage.jpg', 0, 1, 1, 0, 1), (3, 'ui/noImage.jpg', 0, 1, 1, 0, 1);
 
-INSERT INTO COMMENT (PROFILE_ID, COMM_DESC, COMM_DATE, REC_ID) VALUES (1, 'Lovely starter.', '2026-01-12', 1),
+INSERT INTO COMMENT (PROFILE_ID, COMM_DESC, COMM_DATE, REC_ID) VALUES (1, 'Lovely starter.', '2026-01-12', 1), (2, 'Sticky and sweet.', '2026-04-20', 4),
   (2, 'Creamy and rich.', '2026-03-14', 3), (3, 'Too sweet for me.', '2026-05-20', 5);
 INSERT INTO RATING (RATING_VALUE, RECIPE_ID, USER_ID, RATING_DATE) VALUES (4, 1, 2, '2026-01-10'), (4, 1, 1, '2026-01-12'),
   (3, 2, 2, '2026-02-11'), (5, 3, 1, '2026-03-12'), (5, 3, 2, '2026-03-14'), (4, 4, 1, '2026-04-13'), (2, 5, 3, '2026-05-14'),
-  (3, 6, 2, '2026-06-15');
+  (3, 6, 2, '2026-06-15'), (2, 4, 2, '2026-06-20');
 INSERT INTO RECIPEVIEWED (USER_ID, RECIPE_ID, RECVIEW_MTHYR) VALUES ('maria', 1, '2026/01'), ('Not Registered', 1, '2026/02'),
   ('admin', 3, '2026/03'), ('Not Registered', 3, '2026/03'), ('tom', 5, '2026/05');
