@@ -4,10 +4,6 @@ Imports System.Text.RegularExpressions
 ' Recipe authoring: add, edit and delete a recipe.
 Public Class AuthoringTests
 
-    Private Shared Function Rows(sql As String) As String
-        Return Db.Query(sql).Replace(vbLf, "|")
-    End Function
-
     <Fact>
     Public Sub AddRecipeStoresTheRecipeWithItsStagedPartsTagsAndMainPhoto()
         Dim cook As Browser = Browser.SignedIn("maria", "maria-bacon")
@@ -25,10 +21,10 @@ Public Class AuthoringTests
         Dim id As String = Db.Query("SELECT REC_ID FROM RECIPE WHERE REC_NAME = 'Bacon Butty'")
         Assert.Equal($"2|4|1|10|A roll full of bacon.|2|{DateTime.Today:yyyy-MM-dd}|1",
                      Db.Query($"SELECT TYPE_ID || '|' || REC_STARS || '|' || REC_SERVES || '|' || REC_TIME || '|' || REC_DESC || '|' || USER_ID || '|' || REC_DATE || '|' || REC_STARSTIMES FROM RECIPE WHERE REC_ID = {id}"))
-        Assert.Equal("2 slices back bacon|1 bread roll", Rows($"SELECT ING_QTY || ' ' || ING_DESC FROM INGREDIENT WHERE REC_ID = {id} ORDER BY ING_ID"))
-        Assert.Equal("Grill the bacon.|Fill the roll.", Rows($"SELECT METHOD_DESC FROM METHOD WHERE REC_ID = {id} ORDER BY METHOD_ID"))
-        Assert.Equal("breakfast|smoky", Rows($"SELECT TAG FROM RECIPE_TAG_TAGNAME_VIEW WHERE REC_ID = {id} ORDER BY TAG"))
-        Assert.Equal("4|2", Rows($"SELECT RATING_VALUE || '|' || USER_ID FROM RATING WHERE RECIPE_ID = {id}"))
+        Assert.Equal("2 slices back bacon|1 bread roll", String.Join("|", Db.Rows($"SELECT ING_QTY || ' ' || ING_DESC FROM INGREDIENT WHERE REC_ID = {id} ORDER BY ING_ID")))
+        Assert.Equal("Grill the bacon.|Fill the roll.", String.Join("|", Db.Rows($"SELECT METHOD_DESC FROM METHOD WHERE REC_ID = {id} ORDER BY METHOD_ID")))
+        Assert.Equal("breakfast|smoky", String.Join("|", Db.Rows($"SELECT TAG FROM RECIPE_TAG_TAGNAME_VIEW WHERE REC_ID = {id} ORDER BY TAG")))
+        Assert.Equal("4|2", String.Join("|", Db.Rows($"SELECT RATING_VALUE || '|' || USER_ID FROM RATING WHERE RECIPE_ID = {id}")))
         Dim photo As String() = Db.Query($"SELECT GALLERY_PATH || '|' || GALLERY_WIDTH || 'x' || GALLERY_HEIGHT FROM GALLERY WHERE RECIPE_ID = {id} AND GALLERY_MAIN = 1").Split("|"c)
         Assert.Equal("2x2", photo(1))
         Assert.Equal(photo(0), Db.Query($"SELECT REC_IMAGE FROM RECIPE WHERE REC_ID = {id}"))

@@ -8,17 +8,13 @@ Public Class BrowsingTests
         Return Regex.Matches(main, "<li><a href='RecipeDetail.aspx\?ID=(\d+)'>").Select(Function(m) m.Groups(1).Value).ToArray()
     End Function
 
-    Private Shared Function Ids(sql As String) As String()
-        Return Db.Query(sql).Split(vbLf, StringSplitOptions.RemoveEmptyEntries)
-    End Function
-
     <Fact>
     Public Sub CourseListShowsItsTitleAndOnlyThatCoursesRecipes()
         Dim titles As String() = {"Appetizers", "Starters", "First Courses", "Main Courses", "Desserts"}
         For type As Integer = 1 To 5
             Dim html As String = New Browser().Open($"Default.2.aspx?Type={type}")
             Assert.Contains($"id=""ctl00_MainContent_pageTitle"">{titles(type - 1)}</span>", html)
-            Assert.Equal(Ids($"SELECT REC_ID FROM RECIPE WHERE TYPE_ID = {type} ORDER BY REC_ID DESC"), ListedIds(html))
+            Assert.Equal(Db.Rows($"SELECT REC_ID FROM RECIPE WHERE TYPE_ID = {type} ORDER BY REC_ID DESC"), ListedIds(html))
         Next
     End Sub
 
@@ -26,14 +22,14 @@ Public Class BrowsingTests
     Public Sub TagListShowsTheRecipesCarryingTheTagAndEncodesIt()
         Dim html As String = New Browser().Open("webForm3.aspx?Tag=sweet")
         Assert.Contains(">sweet</span>", html)
-        Assert.Equal(Ids("SELECT REC_ID FROM RECIPE_TAG_TAGNAME_VIEW WHERE TAG = 'sweet' ORDER BY REC_ID DESC"), ListedIds(html))
+        Assert.Equal(Db.Rows("SELECT REC_ID FROM RECIPE_TAG_TAGNAME_VIEW WHERE TAG = 'sweet' ORDER BY REC_ID DESC"), ListedIds(html))
         Assert.Contains(">fish &amp; &quot;chips&quot;</span>", New Browser().Open("webForm3.aspx?Tag=fish+%26+%22chips%22"))
     End Sub
 
     <Fact>
     Public Sub SearchListsAndCountsTheMatchingRecipes()
         Dim html As String = New Browser().Open("SearchResults.aspx?Search=cheese")
-        Dim found As String() = Ids("SELECT REC_ID FROM RECIPE WHERE REC_NAME LIKE '%cheese%' OR REC_DESC LIKE '%cheese%' ORDER BY REC_ID DESC")
+        Dim found As String() = Db.Rows("SELECT REC_ID FROM RECIPE WHERE REC_NAME LIKE '%cheese%' OR REC_DESC LIKE '%cheese%' ORDER BY REC_ID DESC")
         Assert.True(found.Length > 1)
         Assert.Equal(found, ListedIds(html))
         Assert.Contains($"Recipes found: {found.Length}", html)

@@ -8,10 +8,6 @@ Public Class ProfileTests
         Return Regex.Matches(html, $"href=""{page}\?ID=(\d+)""").Select(Function(m) m.Groups(1).Value).ToArray()
     End Function
 
-    Private Shared Function Ids(sql As String) As String()
-        Return Db.Query(sql).Split(vbLf, StringSplitOptions.RemoveEmptyEntries)
-    End Function
-
     <Fact>
     Public Sub AnotherCooksProfileShowsTheirCountsDetailsAndActivityWithoutOwnerParts()
         Dim html As String = Browser.SignedIn("admin", "admin-bacon").Open("Profile.aspx?User=maria")
@@ -23,7 +19,7 @@ Public Class ProfileTests
                               ("Comments", "SELECT REC_ID FROM COMMENT WHERE PROFILE_ID = 2 ORDER BY COMM_ID"),
                               ("Ratings", "SELECT RECIPE_ID FROM RATING WHERE USER_ID = 2 ORDER BY RATING_ID")}
             Dim grid As String = Regex.Match(html, $"id=""ctl00_MainContent_grd_Activity{activity.Item1}""(.*?)</table>", RegexOptions.Singleline).Value
-            Assert.Equal(Ids(activity.Item2), Links(grid, "RecipeDetail.aspx"))
+            Assert.Equal(Db.Rows(activity.Item2), Links(grid, "RecipeDetail.aspx"))
         Next
         For Each ownerOnly As String In {"EditRecipe.aspx", "DeleteRecipe.aspx", "DeleteComment.aspx", "DeleteRating.aspx", "btn_PrSaveProfile"}
             Assert.DoesNotContain(ownerOnly, html)

@@ -103,4 +103,9 @@ Public Module Db
             Return output.Trim()
         End Using
     End Function
+
+    ' The query's rows, one string each.
+    Public Function Rows(sql As String) As String()
+        Return Query(sql).Split(vbLf, StringSplitOptions.RemoveEmptyEntries)
+    End Function
 End Module
