@@ -8,7 +8,7 @@ log=$(mktemp)
 "$root/start.sh" > "$log" 2>&1 &
 site=$!
 trap 'kill $site 2>/dev/null; wait $site 2>/dev/null || true' EXIT
-until curl -s -o /dev/null http://127.0.0.1:8080/RSS.aspx; do
+until curl -sf -o /dev/null http://127.0.0.1:8080/RSS.aspx; do
     kill -0 $site 2>/dev/null || { cat "$log"; exit 1; }
     sleep 1
 done
