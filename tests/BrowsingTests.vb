@@ -43,15 +43,17 @@ Public Class BrowsingTests
     Public Sub RecipePageShowsTheRecipeAndRecordsEachFirstLoadAsAView()
         Dim month As String = DateTime.Today.ToString("yyyy/MM")
         Dim views As String = $"SELECT COUNT(*) FROM RECIPEVIEWED WHERE RECIPE_ID = 3 AND RECVIEW_MTHYR = '{month}' AND USER_ID = "
+        Dim anonymousViews As Integer = CInt(Db.Query(views & "'Not Registered'"))
+        Dim mariasViews As Integer = CInt(Db.Query(views & "'maria'"))
         Dim html As String = New Browser().Open("RecipeDetail.aspx?ID=3")
         For Each shown As String In {"<h2>Spaghetti Carbonara</h2>", "ui/5BigBacons.jpg", "Serves: 2. Time: 25 minutes.", "Pasta with eggs, cheese and bacon.",
                                      "Profile.aspx?User=admin", "webForm3.aspx?Tag=pasta", "<li>200 g spaghetti</li>", "<li>Boil the pasta.</li>",
                                      "<img class=""gallery"" src='ui/noImage.jpg'", "<b>maria</b> (2026-03-14): Creamy and rich."}
             Assert.Contains(shown, html)
         Next
-        Assert.Equal("1", Db.Query(views & "'Not Registered'"))
+        Assert.Equal(anonymousViews + 1, CInt(Db.Query(views & "'Not Registered'")))
         Browser.SignedIn("maria", "maria-bacon").Open("RecipeDetail.aspx?ID=3")
-        Assert.Equal("1", Db.Query(views & "'maria'"))
+        Assert.Equal(mariasViews + 1, CInt(Db.Query(views & "'maria'")))
         Dim noId As New Browser()
         noId.Open("RecipeDetail.aspx")
         Assert.Equal(Browser.Root & "Default.aspx", noId.Url)
