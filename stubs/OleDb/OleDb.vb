@@ -87,7 +87,7 @@ Namespace Global.System.Data.OleDb
         ' do not keep others (or the same connection's later writes) waiting.
         Public Function ExecuteReader() As OleDbDataReader
             Dim table As New DataTable()
-            Using reader As DbDataReader = Build().ExecuteReader()
+            Using command As DbCommand = Build(), reader As DbDataReader = command.ExecuteReader()
                 For i As Integer = 0 To reader.FieldCount - 1
                     table.Columns.Add(reader.GetName(i), GetType(Object))
                 Next
@@ -101,11 +101,15 @@ Namespace Global.System.Data.OleDb
         End Function
 
         Public Function ExecuteNonQuery() As Integer
-            Return Build().ExecuteNonQuery()
+            Using command As DbCommand = Build()
+                Return command.ExecuteNonQuery()
+            End Using
         End Function
 
         Public Function ExecuteScalar() As Object
-            Return Build().ExecuteScalar()
+            Using command As DbCommand = Build()
+                Return command.ExecuteScalar()
+            End Using
         End Function
 
         Public Sub Dispose() Implements IDisposable.Dispose
