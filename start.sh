@@ -16,7 +16,7 @@ mkdir -p "$root/src/Image"
 run=$(mktemp -d)
 chmod 755 "$run"
 sed -e "s|@RUN@|$run|g" -e "s|@SITE@|$root/src|g" "$root/nginx.conf" > "$run/nginx.conf"
-export PATH="$root/stubs:$PATH" MONO_IOMAP=all
+export PATH="$root/stubs:$PATH"
 fastcgi-mono-server4 /applications=/:"$root/src" /socket=tcp:127.0.0.1:9001 &
 fastcgi=$!
 nginx -c "$run/nginx.conf" -p "$run" -g 'daemon off;' &
