@@ -56,7 +56,7 @@ Namespace Global.System.Data.OleDb
         End Sub
 
         ' Jet SQL into SQLite SQL, each placeholder renamed @p0, @p1, ... in the order it stands.
-        Friend Shared Function Translate(jetSql As String) As String
+        Private Shared Function Translate(jetSql As String) As String
             Dim text As String = Regex.Replace(jetSql, "@@IDENTITY", "last_insert_rowid()", RegexOptions.IgnoreCase)
             Dim top As Match = Regex.Match(text, "^\s*SELECT\s+TOP\s+(\d+)\s+", RegexOptions.IgnoreCase)
             If top.Success Then text = "SELECT " & text.Substring(top.Length) & " LIMIT " & top.Groups(1).Value
