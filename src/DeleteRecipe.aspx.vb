@@ -69,6 +69,23 @@ Public Class DeleteRecipe
         myConnection6.Close()
         myConnection6.Dispose()
 
+        ' ======  DELETE RATING ITEM(S)  =====
+        Dim myConnection5 As OleDbConnection = New OleDbConnection( _
+        System.Configuration.ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
+        Dim myCommand5 As OleDbCommand
+        Dim mysqlA5 As String
+
+        mysqlA5 = "DELETE from RATING where RECIPE_ID=@f1 "
+        myCommand5 = New OleDbCommand(mysqlA5, myConnection5)
+        myCommand5.CommandType = CommandType.Text
+        myCommand5.Parameters.AddWithValue("@f1", short_rec_id)
+
+        myConnection5.Open()
+        myCommand5.ExecuteNonQuery()
+        myCommand5.Dispose()
+        myConnection5.Close()
+        myConnection5.Dispose()
+
         '================= DELETE INGREDIENT ITEM(S) ===================
         Dim myConnection2 As OleDbConnection = New OleDbConnection( _
                 System.Configuration.ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)

@@ -81,7 +81,7 @@ Public Class AuthoringTests
         Assert.Contains("<a href=""DeleteRecipe.aspx?ID=1"">Delete</a>", profile)
         cook.Open("DeleteRecipe.aspx?ID=1")
         Assert.Equal(Browser.Root & "Profile.aspx?User=maria", cook.Url)
-        For Each table As String In {"RECIPE WHERE REC_ID", "GALLERY WHERE RECIPE_ID", "COMMENT WHERE REC_ID", "RECIPEVIEWED WHERE RECIPE_ID", "INGREDIENT WHERE REC_ID", "RECIPE_TAG WHERE REC_ID"}
+        For Each table As String In {"RECIPE WHERE REC_ID", "GALLERY WHERE RECIPE_ID", "COMMENT WHERE REC_ID", "RECIPEVIEWED WHERE RECIPE_ID", "INGREDIENT WHERE REC_ID", "RECIPE_TAG WHERE REC_ID", "RATING WHERE RECIPE_ID"}
             Assert.Equal("0", Db.Query($"SELECT COUNT(*) FROM {table} = 1"))
         Next
     End Sub

@@ -76,15 +76,18 @@ Public Class BrowsingTests
 
     <Fact>
     Public Sub RatingIsStoredOnceAndTheStarsFollowTheAverage()
+        Db.Query("INSERT INTO RATING (RATING_VALUE, RECIPE_ID, USER_ID, RATING_DATE) VALUES (4, 2, 3, '2026-02-20')")
         Dim admin As Browser = Browser.SignedIn("admin", "admin-bacon")
         admin.Open("RecipeDetail.aspx?ID=2")
         admin.Post(New Dictionary(Of String, String) From {{"ctl00$MainContent$btn_ClickToRate", "Rate this recipe"}})
         admin.Post(New Dictionary(Of String, String) From {{"ctl00$MainContent$rtg_RateRecipe", "4"}, {"ctl00$MainContent$btn_SubmitRating", "Submit rating"}})
         Assert.Contains("Thank you for rating this recipe.", admin.Html)
         Assert.Equal("4", Db.Query("SELECT RATING_VALUE FROM RATING WHERE RECIPE_ID = 2 AND USER_ID = 1"))
-        Assert.Equal("3.5|2", Db.Query("SELECT REC_STARS || '|' || REC_STARSTIMES FROM RECIPE R INNER JOIN STAT_TOTAL_AVG_RATING S ON S.RECIPE_ID = R.REC_ID " &
-                                        "WHERE REC_ID = 2 AND REC_STARS = AverageRating AND REC_STARSTIMES = TotalRatings"))
-        Assert.DoesNotContain("btn_ClickToRate", admin.Open("RecipeDetail.aspx?ID=2"))
+        Assert.Equal("4|3", Db.Query("SELECT REC_STARS || '|' || REC_STARSTIMES FROM RECIPE R INNER JOIN STAT_TOTAL_AVG_RATING S ON S.RECIPE_ID = R.REC_ID " &
+                                      "WHERE REC_ID = 2 AND ROUND(AverageRating, 2) = 3.67 AND REC_STARSTIMES = TotalRatings"))
+        Dim rated As String = admin.Open("RecipeDetail.aspx?ID=2")
+        Assert.Contains("ui/4BigBacons.jpg", rated)
+        Assert.DoesNotContain("btn_ClickToRate", rated)
         Dim blocked As String = Browser.SignedIn("tom", "tom-bacon").Open("RecipeDetail.aspx?ID=2")
         Assert.Contains("you cannot rate recipes", blocked)
         Assert.DoesNotContain("btn_ClickToRate", blocked)

@@ -1,4 +1,4 @@
--- Seed data: the five courses, a few countries, the three accounts of the README, five recipes.
+-- Seed data: the five courses, a few countries, the three accounts of the README, six recipes.
 INSERT INTO RECIPE_TYPE (TYPE_ID, TYPE_DESC) VALUES (1, 'Appetizers'), (2, 'Starters'), (3, 'First Courses'),
   (4, 'Main Courses'), (5, 'Desserts');
 INSERT INTO COUNTRY (CTRY_ID, CTRY_NAME) VALUES (1, 'Ireland'), (2, 'United States'), (3, 'Canada'), (4, 'Germany');
