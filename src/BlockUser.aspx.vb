@@ -16,14 +16,14 @@ Public Class BlockUser
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         'the argument that will pass through the url will be the
-        ' user name to block
+        ' user name to block; only an administrator blocks
 
         Dim RedirectUrl As String = String.Empty
-        If Request.Params("USER") = "" Then
+        If Request.Params("USER") = "" Or Not User.IsInRole("administrator") Then
             Response.Redirect(RedirectUrl)
         End If
 
-        If Not IsPostBack Then
+        If Not IsPostBack And Request.UrlReferrer IsNot Nothing Then
             RedirectUrl = Request.UrlReferrer.ToString()
         End If
 
@@ -44,6 +44,9 @@ Public Class BlockUser
         'open a connection to the db and execute the diretly with the params
         connection.Open()
         a_command.ExecuteNonQuery()
+        a_command.Dispose()
+        connection.Close()
+        connection.Dispose()
 
         Response.Redirect(RedirectUrl)
 

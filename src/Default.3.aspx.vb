@@ -39,16 +39,15 @@ Public Class SiteManager
         If (results.HasRows) Then
             While (results.Read())
                 ' A row with TYPE_DESC Breakfast and NUMTypes 12 becomes ['Breakfast', 12], with
-                ' the description quoted and the count left as a number.
-                htmlScript += "['" + results("TYPE_DESC").ToString() + "', " + results("NUMTypes").ToString() + "],"
+                ' the description quoted (and escaped for JavaScript) and the count left as a number.
+                htmlScript += "['" + System.Web.HttpUtility.JavaScriptStringEncode(results("TYPE_DESC").ToString()) + "', " + results("NUMTypes").ToString() + "],"
             End While
         End If
         results.Close()
         connStr.Close()
 
-        ' Drops the comma after the last row, which relies on at least one row having been
-        ' appended.
-        htmlScript = htmlScript.Substring(0, htmlScript.Length - 1)
+        ' Drops the comma after the last row, when a row was appended.
+        htmlScript = htmlScript.TrimEnd(","c)
 
         htmlScript &= "]);"
         htmlScript &= "var options = { 'title': '', 'width': 800, 'height': 400, is3D: true };"
@@ -122,7 +121,7 @@ Public Class SiteManager
         Dim results As OleDbDataReader = cmd.ExecuteReader()
         If (results.HasRows) Then
             While (results.Read())
-                htmlScript += "['" + results("CTRY_NAME").ToString() + "', " + results("TotalPerCountry").ToString() + "],"
+                htmlScript += "['" + System.Web.HttpUtility.JavaScriptStringEncode(results("CTRY_NAME").ToString()) + "', " + results("TotalPerCountry").ToString() + "],"
             End While
         End If
         results.Close()

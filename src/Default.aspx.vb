@@ -25,15 +25,19 @@ Public Class _Default
 
         While rdr.Read() And count < 5
             srcarr += rdr("REC_IMAGE") & ","
-            namearr += rdr("REC_NAME") & ","
+            namearr += rdr("REC_NAME") & ControlChars.NullChar
             idarr += rdr("REC_ID") & ","
             count += 1
         End While
-
+        rdr.Close()
+        connection.Close()
+        connection.Dispose()
 
         Dim strArray() As String = srcarr.Split(New Char() {","c})
-        Dim nameArray() As String = namearr.Split(New Char() {","c})
+        Dim nameArray() As String = namearr.Split(New Char() {ControlChars.NullChar})
         Dim idArray() As String = idarr.Split(New Char() {","c})
+        ' With fewer than five recipes, the banner's other places stay empty.
+        ReDim Preserve strArray(4), nameArray(4), idArray(4)
 
         bnrImage1.ImageUrl = strArray(0)
         bnrImage2.ImageUrl = strArray(1)

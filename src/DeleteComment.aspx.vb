@@ -23,12 +23,26 @@ Public Class DeleteComment
             Response.Redirect("Profile.aspx?User=" & User.Identity.Name)
         End If
 
-        If Not IsPostBack Then
+        If Not IsPostBack And Request.UrlReferrer IsNot Nothing Then
             RedirectUrl = Request.UrlReferrer.ToString()
         End If
 
         'grab the comment id passed to us in the url
         Dim commentGUID As String = Request.QueryString("ID")
+
+        'only the comment's writer or an administrator deletes it
+        Dim ownerConnection As New OleDbConnection(ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
+        Dim ownerCommand As New OleDbCommand("SELECT * FROM COMMENT WHERE COMM_ID=@f1 AND PROFILE_ID IN (SELECT PROFILE_ID FROM PROFILE WHERE USER_UNAME=@f2)", ownerConnection)
+        ownerCommand.Parameters.AddWithValue("@f1", commentGUID)
+        ownerCommand.Parameters.AddWithValue("@f2", User.Identity.Name)
+        ownerConnection.Open()
+        Dim isWriter As Boolean = ownerCommand.ExecuteReader().HasRows
+        ownerCommand.Dispose()
+        ownerConnection.Close()
+        ownerConnection.Dispose()
+        If Not isWriter And Not User.IsInRole("administrator") Then
+            Response.Redirect("Profile.aspx?User=" & User.Identity.Name)
+        End If
         'add db reference
         Dim connection As New OleDbConnection(ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
         'delete query for the comment

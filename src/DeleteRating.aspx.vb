@@ -22,11 +22,25 @@ Public Class DeleteRating
             Response.Redirect("Profile.aspx?User=" & User.Identity.Name)
         End If
 
-        If Not IsPostBack Then
+        If Not IsPostBack And Request.UrlReferrer IsNot Nothing Then
             RedirectUrl = Request.UrlReferrer.ToString()
         End If
 
         Dim commentGUID As String = Request.QueryString("ID")
+
+        'only the rating's rater or an administrator deletes it
+        Dim ownerConnection As New OleDbConnection(ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
+        Dim ownerCommand As New OleDbCommand("SELECT * FROM RATING WHERE RATING_ID=@f1 AND USER_ID IN (SELECT PROFILE_ID FROM PROFILE WHERE USER_UNAME=@f2)", ownerConnection)
+        ownerCommand.Parameters.AddWithValue("@f1", commentGUID)
+        ownerCommand.Parameters.AddWithValue("@f2", User.Identity.Name)
+        ownerConnection.Open()
+        Dim isRater As Boolean = ownerCommand.ExecuteReader().HasRows
+        ownerCommand.Dispose()
+        ownerConnection.Close()
+        ownerConnection.Dispose()
+        If Not isRater And Not User.IsInRole("administrator") Then
+            Response.Redirect("Profile.aspx?User=" & User.Identity.Name)
+        End If
 
         'get the recipe id from the rating that we are deleting, which must then be passed to the statistics tables
         'check that the rating exists and grab the recipeID in the process

@@ -59,6 +59,9 @@ Public Class EditProfile
                 profile_Image.ImageUrl = myReader.Item("USER_PHOTO").ToString()
 
             End If
+            myCommand.Dispose()
+            myConnection.Close()
+            myConnection.Dispose()
 
             '================ COUNTRY TAKE ======================
             Dim myConnection3 As OleDbConnection = New OleDbConnection( _
@@ -78,6 +81,9 @@ Public Class EditProfile
                     profile_Country.Text = myReader3.Item("CTRY_NAME")
                 End If
             End If
+            myCommand3.Dispose()
+            myConnection3.Close()
+            myConnection3.Dispose()
         End If
     End Sub
 

@@ -39,9 +39,9 @@ Public Class RSS
         Dim dataReader As OleDbDataReader
         dataReader = recipeData.ExecuteReader()
 
-        ' At the site root ApplicationPath is "/", so recipe 42 links to the host followed by
-        ' /RecipeDetail.aspx?ID=42.
-        Dim strAppPath As String = Request.Url.GetLeftPart(UriPartial.Authority) & Request.ApplicationPath
+        ' The application path ends in a slash, so recipe 42 links to the host followed by
+        ' /RecipeDetail.aspx?ID=42 at the site root, or /app/RecipeDetail.aspx?ID=42 under /app.
+        Dim strAppPath As String = Request.Url.GetLeftPart(UriPartial.Authority) & System.Web.VirtualPathUtility.AppendTrailingSlash(Request.ApplicationPath)
         ' Items must be written while the channel element is still open, so this loop has to stay
         ' before the closing WriteEndElement calls.
         While dataReader.Read()

@@ -40,6 +40,8 @@ Partial Public Class RecipeDetail
                 userBlocked = objDataReader0("USER_BLCKD")
             End If
         End If
+        profileConnection.Close()
+        profileConnection.Dispose()
 
         ' Hides the rate button if the current user has already rated this recipe
         Dim ratingConnection As OleDbConnection = New OleDbConnection(System.Configuration.ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
@@ -68,6 +70,8 @@ Partial Public Class RecipeDetail
                 End If
             End If
         End While
+        ratingConnection.Close()
+        ratingConnection.Dispose()
 
         plc_RateRecipe.Visible = False
         lblNotAllowedToRate.Visible = False
@@ -99,6 +103,8 @@ Partial Public Class RecipeDetail
             lst_Comments.DataSource = objDataReader2
             ' Binds the comments datasource to the real datasource so the user can see the comments
             lst_Comments.DataBind()
+            ' Closes the reader, so that the connection is free for the insert below
+            objDataReader2.Close()
 
 
             ' Adds new recipe view value to recipe viewed table
@@ -119,6 +125,8 @@ Partial Public Class RecipeDetail
 
             ' Executes query
             objCmd5.ExecuteNonQuery()
+            objDbConnection.Close()
+            objDbConnection.Dispose()
 
         End If
 
@@ -193,6 +201,8 @@ Partial Public Class RecipeDetail
                 currentProfile = objDataReader0("PROFILE_ID")
             End If
         End If
+        objConnection.Close()
+        objConnection.Dispose()
 
 
         ' Creates connection to the database to add the comment
@@ -235,6 +245,8 @@ Partial Public Class RecipeDetail
         lst_Comments.DataSource = objDataReader2
         ' Binds the comments datasource to the real datasource so the user can see the comments
         lst_Comments.DataBind()
+        commentConnection.Close()
+        commentConnection.Dispose()
 
         tb_CommComment.Text = ""
     End Sub
@@ -275,6 +287,8 @@ Partial Public Class RecipeDetail
                 currentProfile = objDataReader0("PROFILE_ID")
             End If
         End If
+        objConnection.Close()
+        objConnection.Dispose()
 
         ' Creates connection to the database to add the rating
         Dim ratingConnection As OleDbConnection = New OleDbConnection(System.Configuration.ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
@@ -337,6 +351,8 @@ Partial Public Class RecipeDetail
                 averageRatingsFromDB = objDataReader2("AverageRating")
             End If
         End If
+        objConnection2.Close()
+        objConnection2.Dispose()
 
 
         ' Updates the recipe stars based on the newly available average of all recipe ratings in the recipe table

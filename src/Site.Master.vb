@@ -80,7 +80,7 @@ Public Class Site
 
             If System.IO.Path.GetFileName(Me.Request.Url.AbsolutePath.ToString()) = "Profile.aspx" Then
                 plc_MenuTags.Visible = False
-            Else
+            ElseIf System.IO.Path.GetFileName(Me.Request.Url.ToString()) <> "EditProfile.aspx" Then
                 plc_MenuTags.Visible = True
             End If
         End If

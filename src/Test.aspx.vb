@@ -32,14 +32,14 @@ Public Class TestPage
             While (results.Read())
                 ' A row with TYPE_DESC Soup and NUMTypes 4 becomes ['Soup', 4], so every row ends
                 ' in a comma.
-                htmlScript += "['" + results("TYPE_DESC").ToString() + "', " + results("NUMTypes").ToString() + "],"
+                htmlScript += "['" + System.Web.HttpUtility.JavaScriptStringEncode(results("TYPE_DESC").ToString()) + "', " + results("NUMTypes").ToString() + "],"
             End While
         End If
         results.Close()
         connStr.Close()
 
-        ' Removes the final row's comma, which relies on at least one row having been read.
-        htmlScript = htmlScript.Substring(0, htmlScript.Length - 1)
+        ' Removes the final row's comma, when a row was read.
+        htmlScript = htmlScript.TrimEnd(","c)
 
         htmlScript &= "]);"
         htmlScript &= "var options = { 'title': '', 'width': 600, 'height': 350, is3D: true };"

@@ -7,8 +7,8 @@ Public Class UnblockUser
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim url As String = String.Empty
 
-        If Request.Params("USER") = "" Then Response.Redirect(url)
-        If Not IsPostBack Then url = Request.UrlReferrer.ToString()
+        If Request.Params("USER") = "" Or Not Page.User.IsInRole("administrator") Then Response.Redirect(url)
+        If Not IsPostBack And Request.UrlReferrer IsNot Nothing Then url = Request.UrlReferrer.ToString()
         Dim username As String = Request.QueryString("USER")
 
         'start block
@@ -24,6 +24,9 @@ Public Class UnblockUser
 
         connection.Open()
         command.ExecuteNonQuery()
+        command.Dispose()
+        connection.Close()
+        connection.Dispose()
         'end block
         Response.Redirect(url)
 

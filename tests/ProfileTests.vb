@@ -78,6 +78,15 @@ Public Class ProfileTests
         Assert.Equal("0", Db.Query($"SELECT COUNT(*) FROM COMMENT WHERE COMM_ID = {id}"))
         cook.Open("DeleteComment.aspx")
         Assert.Equal(Browser.Root & "Profile.aspx?User=maria", cook.Url)
+        ' Only its writer or an administrator deletes a comment.
+        Dim others As String = Db.Query("SELECT COMM_ID FROM COMMENT WHERE COMM_DESC = 'Lovely starter.'")
+        cook.Open($"DeleteComment.aspx?ID={others}")
+        Assert.Equal("1", Db.Query($"SELECT COUNT(*) FROM COMMENT WHERE COMM_ID = {others}"))
+        ' With no page to go back to, the delete ends on the home page.
+        Dim spare As String = Db.Query("INSERT INTO COMMENT (PROFILE_ID, COMM_DESC, COMM_DATE, REC_ID) VALUES (2, 'Spare.', '2026-07-01', 4); SELECT last_insert_rowid()")
+        cook.Open($"DeleteComment.aspx?ID={spare}", referrer:=False)
+        Assert.Equal(Browser.Root, cook.Url)
+        Assert.Equal("0", Db.Query($"SELECT COUNT(*) FROM COMMENT WHERE COMM_ID = {spare}"))
     End Sub
 
     <Fact>
@@ -89,6 +98,15 @@ Public Class ProfileTests
         cook.Open($"DeleteRating.aspx?ID={id}")
         Assert.Equal(Browser.Root & "Profile.aspx?User=maria", cook.Url)
         Assert.Equal("0", Db.Query($"SELECT COUNT(*) FROM RATING WHERE RATING_ID = {id}"))
+        Assert.Equal("4|1", Db.Query("SELECT REC_STARS || '|' || REC_STARSTIMES FROM RECIPE WHERE REC_ID = 4"))
+        ' Only its rater or an administrator deletes a rating.
+        Dim others As String = Db.Query("SELECT RATING_ID FROM RATING WHERE RECIPE_ID = 4 AND USER_ID = 1")
+        cook.Open($"DeleteRating.aspx?ID={others}")
+        Assert.Equal("1", Db.Query($"SELECT COUNT(*) FROM RATING WHERE RATING_ID = {others}"))
+        ' With no page to go back to, the delete ends on the home page.
+        Dim spare As String = Db.Query("INSERT INTO RATING (RATING_VALUE, RECIPE_ID, USER_ID, RATING_DATE) VALUES (1, 4, 2, '2026-07-01'); SELECT last_insert_rowid()")
+        cook.Open($"DeleteRating.aspx?ID={spare}", referrer:=False)
+        Assert.Equal(Browser.Root, cook.Url)
         Assert.Equal("4|1", Db.Query("SELECT REC_STARS || '|' || REC_STARSTIMES FROM RECIPE WHERE REC_ID = 4"))
     End Sub
 

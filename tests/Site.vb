@@ -40,8 +40,9 @@ Public Class Browser
         Return Post(New Dictionary(Of String, String) From {{Content & button, "Upload"}}, Tuple.Create(Content & field, Photo))
     End Function
 
-    Public Function Open(path As String) As String
-        Return Send(New HttpRequestMessage(HttpMethod.Get, New Uri(New Uri(Url), path)))
+    ' Opens a page from the current one; without referrer, as a typed address or a bookmark does.
+    Public Function Open(path As String, Optional referrer As Boolean = True) As String
+        Return Send(New HttpRequestMessage(HttpMethod.Get, New Uri(New Uri(Url), path)), referrer)
     End Function
 
     ' Posts the current page's form as a browser does: its hidden and text fields, checked boxes,
@@ -76,8 +77,8 @@ Public Class Browser
         Return Send(New HttpRequestMessage(HttpMethod.Post, New Uri(New Uri(Url), WebUtility.HtmlDecode(action))) With {.Content = form})
     End Function
 
-    Private Function Send(request As HttpRequestMessage) As String
-        request.Headers.Referrer = New Uri(Url)
+    Private Function Send(request As HttpRequestMessage, Optional referrer As Boolean = True) As String
+        If referrer Then request.Headers.Referrer = New Uri(Url)
         Dim response As HttpResponseMessage = client.Send(request)
         Url = response.RequestMessage.RequestUri.ToString()
         Html = response.Content.ReadAsStringAsync().Result

@@ -9,11 +9,12 @@ Public Class SiteManagerTests
     Private Shared Function ChartRows(html As String, element As String) As String()
         Dim script As String = Regex.Match(html, $"<script>google.load[^<]*getElementById\('{element}'\)[^<]*</script>").Value
         Assert.NotEmpty(script)
-        Return Regex.Matches(script, "\['([^']*)', (\d+)\]").Select(Function(m) m.Groups(1).Value & "|" & m.Groups(2).Value).ToArray()
+        Return Regex.Matches(script, "\['([^']*)', (\d+)\]").Select(Function(m) Regex.Unescape(m.Groups(1).Value) & "|" & m.Groups(2).Value).ToArray()
     End Function
 
     <Fact>
     Public Sub SiteManagerDrawsTheChartsAndListsAllContentWithItsLinks()
+        Db.Query("INSERT INTO COUNTRY (CTRY_NAME) VALUES ('Côte d''Ivoire'); INSERT INTO PROFILE (USER_UNAME, CTRY_ID) VALUES ('awa', last_insert_rowid())")
         Dim html As String = Browser.SignedIn("admin", "admin-bacon").Open("Default.3.aspx")
         Assert.Equal(Db.Rows(RecipesPerCourse),
                      ChartRows(html, "div_recCategories"))
@@ -47,10 +48,35 @@ Public Class SiteManagerTests
         Assert.Equal(Browser.Root & "Default.3.aspx", admin.Url)
         Assert.Equal("0", Db.Query("SELECT USER_BLCKD FROM PROFILE WHERE USER_UNAME = 'maria'"))
         Assert.Contains("AddRecipe.aspx", blocked.Open("Default.aspx"))
+        ' From a typed address, with no page to go back to, both end on the home page.
+        For Each change In {("BlockUser", "1"), ("UnblockUser", "0")}
+            admin.Open($"{change.Item1}.aspx?USER=maria", referrer:=False)
+            Assert.Equal(Browser.Root, admin.Url)
+            Assert.Equal(change.Item2, Db.Query("SELECT USER_BLCKD FROM PROFILE WHERE USER_UNAME = 'maria'"))
+        Next
+        ' Only an administrator blocks and unblocks.
+        blocked.Open("BlockUser.aspx?USER=admin")
+        blocked.Open("UnblockUser.aspx?USER=tom")
+        Assert.Equal("0|1", Db.Query("SELECT (SELECT USER_BLCKD FROM PROFILE WHERE USER_UNAME = 'admin') || '|' || (SELECT USER_BLCKD FROM PROFILE WHERE USER_UNAME = 'tom')"))
         Dim before As String = Db.Query("SELECT group_concat(USER_BLCKD) FROM PROFILE")
         admin.Open("BlockUser.aspx")
         admin.Open("UnblockUser.aspx")
         Assert.Equal(before, Db.Query("SELECT group_concat(USER_BLCKD) FROM PROFILE"))
+    End Sub
+
+    <Fact>
+    Public Sub AdministratorEditsAndDeletesAnyCooksContent()
+        Dim admin As Browser = Browser.SignedIn("admin", "admin-bacon")
+        Assert.Contains("value=""Bacon and Potato Soup""", admin.Open("EditRecipe.aspx?ID=2"))
+        For Each spare In {("RECIPE (REC_NAME, USER_ID) VALUES ('Spare Rashers', 2)", "DeleteRecipe", "RECIPE WHERE REC_ID"),
+                           ("COMMENT (PROFILE_ID, COMM_DESC, COMM_DATE, REC_ID) VALUES (2, 'Spare.', '2026-07-01', 5)", "DeleteComment", "COMMENT WHERE COMM_ID"),
+                           ("RATING (RATING_VALUE, RECIPE_ID, USER_ID, RATING_DATE) VALUES (2, 5, 2, '2026-07-01')", "DeleteRating", "RATING WHERE RATING_ID")}
+            Dim id As String = Db.Query($"INSERT INTO {spare.Item1}; SELECT last_insert_rowid()")
+            admin.Open("Default.3.aspx")
+            admin.Open($"{spare.Item2}.aspx?ID={id}")
+            Assert.Equal(Browser.Root & "Default.3.aspx", admin.Url)
+            Assert.Equal("0", Db.Query($"SELECT COUNT(*) FROM {spare.Item3} = {id}"))
+        Next
     End Sub
 
     <Fact>

@@ -15,6 +15,15 @@ Public Class SiteTests
         Dim rated As MatchCollection = Regex.Matches(html, "<a href='RecipeDetail.aspx\?ID=(\d+)'>[^<]*</a>\s*<img src='ui/(\d)Bacons.jpg'")
         Assert.Equal(Db.Query("SELECT COUNT(*) FROM RECIPE"), rated.Count.ToString())
         Assert.Equal(Db.Query("SELECT MAX(REC_STARS) FROM RECIPE"), rated(0).Groups(2).Value)
+        ' With only three recipes, the banner shows those three.
+        Db.Query("CREATE TABLE RECIPE_ASIDE AS SELECT * FROM RECIPE WHERE REC_ID NOT IN (SELECT REC_ID FROM RECIPE ORDER BY REC_ID DESC LIMIT 3); " &
+                 "DELETE FROM RECIPE WHERE REC_ID IN (SELECT REC_ID FROM RECIPE_ASIDE)")
+        Try
+            html = New Browser().Open("Default.aspx")
+        Finally
+            Db.Query("INSERT INTO RECIPE SELECT * FROM RECIPE_ASIDE; DROP TABLE RECIPE_ASIDE")
+        End Try
+        Assert.Contains($"href=""/RecipeDetail.aspx?ID={newest(2).Split("|"c)(0)}""><img id=""ctl00_MainContent_bnrImage3""", html)
     End Sub
 
     <Fact>
