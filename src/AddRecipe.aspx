@@ -29,7 +29,7 @@
         </Columns>
     </asp:GridView>
     <asp:SqlDataSource ID="IngDataSource" runat="server" ConnectionString="<%$ ConnectionStrings:recipeConnectionString %>"
-        ProviderName="<%$ ConnectionStrings:recipeConnectionString.ProviderName %>" SelectCommand="SELECT * FROM INGREDIENT WHERE ING_TEMP = 1" />
+        ProviderName="<%$ ConnectionStrings:recipeConnectionString.ProviderName %>" SelectCommand="SELECT * FROM INGREDIENT WHERE ING_TEMP <> 0" />
     <p>Quantity: <asp:TextBox ID="ing_Qty" runat="server" /> Ingredient: <asp:TextBox ID="ing_Desc" runat="server" />
         <asp:Button ID="btn_AddToIngredients" runat="server" Text="Add ingredient" CausesValidation="false" /></p>
     <h3>Method</h3>
@@ -37,7 +37,7 @@
         <Columns><asp:BoundField HeaderText="Step" DataField="METHOD_DESC" /></Columns>
     </asp:GridView>
     <asp:SqlDataSource ID="SqlDataSource2" runat="server" ConnectionString="<%$ ConnectionStrings:recipeConnectionString %>"
-        ProviderName="<%$ ConnectionStrings:recipeConnectionString.ProviderName %>" SelectCommand="SELECT * FROM METHOD WHERE METHOD_TEMP = 1" />
+        ProviderName="<%$ ConnectionStrings:recipeConnectionString.ProviderName %>" SelectCommand="SELECT * FROM METHOD WHERE METHOD_TEMP <> 0" />
     <p>Step: <asp:TextBox ID="meth_Desc" runat="server" TextMode="MultiLine" />
         <asp:Button ID="btn_AddToMethods" runat="server" Text="Add step" CausesValidation="false" /></p>
     <h3>Photos (select the main one)</h3>
@@ -49,7 +49,7 @@
         </Columns>
     </asp:GridView>
     <asp:SqlDataSource ID="galleryDataSource" runat="server" ConnectionString="<%$ ConnectionStrings:recipeConnectionString %>"
-        ProviderName="<%$ ConnectionStrings:recipeConnectionString.ProviderName %>" SelectCommand="SELECT * FROM GALLERY WHERE GALLERY_TEMP = 1" />
+        ProviderName="<%$ ConnectionStrings:recipeConnectionString.ProviderName %>" SelectCommand="SELECT * FROM GALLERY WHERE GALLERY_TEMP <> 0" />
     <p><asp:FileUpload ID="fup_Gallery" runat="server" />
         <asp:Button ID="btn_AddToGallery" runat="server" Text="Add photo" CausesValidation="false" /></p>
     <p><asp:Button ID="btn_AddRecipe" runat="server" Text="Save recipe" /></p>

@@ -14,14 +14,14 @@ Public Class AddRecipe
             AddRecTitle.Text = "Edit Recipe"
         End If
 
-        If Not IsPostBack Then 'Clears all TEMP DATA
+        If Not IsPostBack Then 'Clears this user's TEMP DATA
             '-------------------------------
                 'Deletes staging gallery details
                 Dim connectionDelGal As New OleDb.OleDbConnection(System.Configuration.ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
                 Dim sqlDelGal As String = "DELETE from GALLERY where GALLERY_TEMP=@f1 "
                 Dim commandDelGal As New OleDb.OleDbCommand(sqlDelGal, connectionDelGal)
                 commandDelGal.CommandType = CommandType.Text
-                commandDelGal.Parameters.AddWithValue("@f1", True)
+                commandDelGal.Parameters.AddWithValue("@f1", User.Identity.Name)
                 connectionDelGal.Open()
                 commandDelGal.ExecuteNonQuery()
                 commandDelGal.Dispose()
@@ -34,7 +34,7 @@ Public Class AddRecipe
                 Dim sqlDelIng As String = "DELETE from INGREDIENT where ING_TEMP=@f1 "
                 Dim commandDelIng As New OleDb.OleDbCommand(sqlDelIng, connectionDelIng)
                 commandDelIng.CommandType = CommandType.Text
-                commandDelIng.Parameters.AddWithValue("@f1", True)
+                commandDelIng.Parameters.AddWithValue("@f1", User.Identity.Name)
                 connectionDelIng.Open()
                 commandDelIng.ExecuteNonQuery()
                 commandDelIng.Dispose()
@@ -46,7 +46,7 @@ Public Class AddRecipe
                 Dim sqlDelMeth As String = "DELETE from METHOD where METHOD_TEMP=@f1 "
                 Dim commandDelMeth As New OleDb.OleDbCommand(sqlDelMeth, connectionDelMeth)
                 commandDelMeth.CommandType = CommandType.Text
-                commandDelMeth.Parameters.AddWithValue("@f1", True)
+                commandDelMeth.Parameters.AddWithValue("@f1", User.Identity.Name)
                 connectionDelMeth.Open()
                 commandDelMeth.ExecuteNonQuery()
                 commandDelMeth.Dispose()
@@ -68,11 +68,13 @@ Public Class AddRecipe
                 Dim sqlGal As String = "SELECT * FROM GALLERY WHERE GALLERY_TEMP=@f1"
                 Dim command As New OleDb.OleDbCommand(sqlGal, connection)
                 command.CommandType = CommandType.Text
-                command.Parameters.AddWithValue("@f1", True)
+                command.Parameters.AddWithValue("@f1", User.Identity.Name)
                 connection.Open()
                 Dim data_ReadGallery As OleDb.OleDbDataReader = command.ExecuteReader()
                 grd_Gallery.DataSource = data_ReadGallery
                 grd_Gallery.DataBind()
+                connection.Close()
+                connection.Dispose()
             '-------------------------------
             'Staging ingredients retrieval
             '-------------------------------
@@ -80,11 +82,13 @@ Public Class AddRecipe
                 Dim sqlIng As String = "SELECT * FROM INGREDIENT WHERE ING_TEMP=@f1"
                 Dim commandIng As New OleDb.OleDbCommand(sqlIng, connectionIng)
                 commandIng.CommandType = CommandType.Text
-                commandIng.Parameters.AddWithValue("@f1", True)
+                commandIng.Parameters.AddWithValue("@f1", User.Identity.Name)
                 connectionIng.Open()
                 Dim data_read As OleDb.OleDbDataReader = commandIng.ExecuteReader()
                 grd_Ingredients.DataSource = data_read
                 grd_Ingredients.DataBind()
+                connectionIng.Close()
+                connectionIng.Dispose()
 
             '-------------------------------
             'Staging Method retrieval
@@ -93,11 +97,13 @@ Public Class AddRecipe
             Dim sqlMeth As String = "SELECT * FROM METHOD WHERE METHOD_TEMP=@f1"
             Dim commandMeth As New OleDb.OleDbCommand(sqlMeth, connectionMeth)
             commandMeth.CommandType = CommandType.Text
-            commandMeth.Parameters.AddWithValue("@f1", True)
+            commandMeth.Parameters.AddWithValue("@f1", User.Identity.Name)
             connectionMeth.Open()
             Dim data_readMeth As OleDb.OleDbDataReader = commandMeth.ExecuteReader()
             grd_Method.DataSource = data_readMeth
             grd_Method.DataBind()
+            connectionMeth.Close()
+            connectionMeth.Dispose()
         End If
 
 
@@ -120,6 +126,8 @@ Public Class AddRecipe
                 id = data_readQUser("PROFILE_ID")
             End If
         End If
+        connectionQUser.Close()
+        connectionQUser.Dispose()
 
         'Inserting dynamic Image file name
         Dim filename As String = Guid.NewGuid().ToString + ".jpg"
@@ -175,6 +183,8 @@ Public Class AddRecipe
                                 commandRecTag.ExecuteNonQuery()
                             End if
                         Next
+                    connectionRecTag.Close()
+                    connectionRecTag.Dispose()
 
 
         'Updating gallery images
@@ -185,9 +195,11 @@ Public Class AddRecipe
             commandDelGal.CommandType = CommandType.Text
             commandDelGal.Parameters.AddWithValue("@f1", intRecId)
             commandDelGal.Parameters.AddWithValue("@f2", False)
-            commandDelGal.Parameters.AddWithValue("@f3", True)
+            commandDelGal.Parameters.AddWithValue("@f3", User.Identity.Name)
             connectionDelGal.Open()
             commandDelGal.ExecuteNonQuery()
+            connectionDelGal.Close()
+            connectionDelGal.Dispose()
 
             Dim selectedgallery As GridViewRow = grd_Gallery.SelectedRow
             Dim gallpath As String = ""
@@ -205,6 +217,8 @@ Public Class AddRecipe
                     commandSelGal.Parameters.AddWithValue("@f2", selectedgallery.Cells(1).Text)
                     connectionSelGal.Open()
                     commandSelGal.ExecuteNonQuery()
+                    connectionSelGal.Close()
+                    connectionSelGal.Dispose()
 
                     Dim connectionGetGal As New OleDb.OleDbConnection(System.Configuration.ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
                     Dim sqlGetGal As String = "SELECT * from GALLERY WHERE GALLERY_ID=@f1"
@@ -222,16 +236,22 @@ Public Class AddRecipe
                             gallrecid = data_readGal("RECIPE_ID")
                         End If
                     End If
+                    connectionGetGal.Close()
+                    connectionGetGal.Dispose()
             End If
 
-            Dim connectionRecImg As New OleDb.OleDbConnection(System.Configuration.ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
-            Dim sqlRecImg As String = "UPDATE RECIPE SET REC_IMAGE=@f1 WHERE REC_ID=@f2"
-            Dim commandRecImg As New OleDb.OleDbCommand(sqlRecImg, connectionRecImg)
-            commandRecImg.CommandType = CommandType.Text
-            commandRecImg.Parameters.AddWithValue("@f1", gallpath)
-            commandRecImg.Parameters.AddWithValue("@f2", gallrecid)
-            connectionRecImg.Open()
-            commandRecImg.ExecuteNonQuery()
+            If Not selectedgallery Is Nothing Then
+                Dim connectionRecImg As New OleDb.OleDbConnection(System.Configuration.ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
+                Dim sqlRecImg As String = "UPDATE RECIPE SET REC_IMAGE=@f1 WHERE REC_ID=@f2"
+                Dim commandRecImg As New OleDb.OleDbCommand(sqlRecImg, connectionRecImg)
+                commandRecImg.CommandType = CommandType.Text
+                commandRecImg.Parameters.AddWithValue("@f1", gallpath)
+                commandRecImg.Parameters.AddWithValue("@f2", gallrecid)
+                connectionRecImg.Open()
+                commandRecImg.ExecuteNonQuery()
+                connectionRecImg.Close()
+                connectionRecImg.Dispose()
+            End If
 
         '-------------------------------
 
@@ -243,9 +263,11 @@ Public Class AddRecipe
             commandDelIng.CommandType = CommandType.Text
             commandDelIng.Parameters.AddWithValue("@f1", intRecId)
             commandDelIng.Parameters.AddWithValue("@f2", False)
-            commandDelIng.Parameters.AddWithValue("@f3", True)
+            commandDelIng.Parameters.AddWithValue("@f3", User.Identity.Name)
             connectionDelIng.Open()
             commandDelIng.ExecuteNonQuery()
+            connectionDelIng.Close()
+            connectionDelIng.Dispose()
         '-------------------------------
         'Updating Method
         '-------------------------------
@@ -255,9 +277,11 @@ Public Class AddRecipe
             commandDelMeth.CommandType = CommandType.Text
             commandDelMeth.Parameters.AddWithValue("@f1", intRecId)
             commandDelMeth.Parameters.AddWithValue("@f2", False)
-            commandDelMeth.Parameters.AddWithValue("@f3", True)
+            commandDelMeth.Parameters.AddWithValue("@f3", User.Identity.Name)
             connectionDelMeth.Open()
             commandDelMeth.ExecuteNonQuery()
+            connectionDelMeth.Close()
+            connectionDelMeth.Dispose()
         '-------------------------------
 
 
@@ -268,6 +292,8 @@ Public Class AddRecipe
         'INSERT INTO TAG if new tags submitted:
 
             If tb_RecipeNewTags.Text = "" Then
+                connectionRec.Close()
+                connectionRec.Dispose()
                 Response.Redirect("~//Profile.aspx?User=" & Web.HttpContext.Current.User.Identity.Name)
             End If
             Dim newTagArray() As String
@@ -284,6 +310,7 @@ Public Class AddRecipe
                 Dim data_readTagID As OleDb.OleDbDataReader = getTagID.ExecuteReader()
                 data_readTagID.Read()
                 Dim intTagId As Object = data_readTagID.GetValue(0)
+                data_readTagID.Close()
 
                 'Retrieve the taggedid of the newly added tags and INSERT INTO recipe_tag
                 Dim commandRecTagNew As New OleDb.OleDbCommand(sqlRecTag, connectionRec)
@@ -293,6 +320,8 @@ Public Class AddRecipe
                 commandRecTagNew.ExecuteNonQuery()
 
             Next
+            connectionRec.Close()
+            connectionRec.Dispose()
             Response.Redirect("~//Profile.aspx?User=" & Web.HttpContext.Current.User.Identity.Name)
     End Sub
     Protected Sub btn_AddToGallery_Click(sender As Object, e As EventArgs) Handles btn_AddToGallery.Click
@@ -324,6 +353,8 @@ Public Class AddRecipe
 
                 'dispose object
                 imgObject.Dispose()
+            Else
+                Exit Sub
             End If
         'end of picture saving
 
@@ -340,7 +371,7 @@ Public Class AddRecipe
         commandInsGallery.Parameters.AddWithValue("@f2", intSize)
         commandInsGallery.Parameters.AddWithValue("@f3", intWidth)
         commandInsGallery.Parameters.AddWithValue("@f4", intHight)
-        commandInsGallery.Parameters.AddWithValue("@f5", True)
+        commandInsGallery.Parameters.AddWithValue("@f5", User.Identity.Name)
         commandInsGallery.ExecuteNonQuery()
         commandInsGallery.Dispose()
 
@@ -349,7 +380,7 @@ Public Class AddRecipe
         Dim sqlGalleryRetrive As String = "SELECT * FROM GALLERY WHERE GALLERY_TEMP=@f1"
         Dim commandGalleryRetrieve As New OleDb.OleDbCommand(sqlGalleryRetrive, connectGallery)
         commandGalleryRetrieve.CommandType = CommandType.Text
-        commandGalleryRetrieve.Parameters.AddWithValue("@f1", True)
+        commandGalleryRetrieve.Parameters.AddWithValue("@f1", User.Identity.Name)
         Dim data_read As OleDb.OleDbDataReader = commandGalleryRetrieve.ExecuteReader()
         grd_Gallery.DataSource = data_read
         grd_Gallery.DataBind()
@@ -371,7 +402,7 @@ Public Class AddRecipe
             commandIns.CommandType = CommandType.Text
             commandIns.Parameters.AddWithValue("@f1", ing_Qty.Text)
             commandIns.Parameters.AddWithValue("@f2", ing_Desc.Text)
-            commandIns.Parameters.AddWithValue("@f3", True)
+            commandIns.Parameters.AddWithValue("@f3", User.Identity.Name)
             commandIns.ExecuteNonQuery()
             commandIns.Dispose()
             ing_Qty.text = ""
@@ -380,7 +411,7 @@ Public Class AddRecipe
             Dim sql As String = "SELECT * FROM INGREDIENT WHERE ING_TEMP=@f1"
             Dim command As New OleDb.OleDbCommand(sql, connectionIng)
             command.CommandType = CommandType.Text
-            command.Parameters.AddWithValue("@f1", True)
+            command.Parameters.AddWithValue("@f1", User.Identity.Name)
             Dim data_read As OleDb.OleDbDataReader = command.ExecuteReader()
             grd_Ingredients.DataSource = data_read
             grd_Ingredients.DataBind()
@@ -400,7 +431,7 @@ Public Class AddRecipe
         Dim commandIns As New OleDb.OleDbCommand(sqlIns, connectionIng)
         commandIns.CommandType = CommandType.Text
         commandIns.Parameters.AddWithValue("@f1", meth_Desc.Text)
-        commandIns.Parameters.AddWithValue("@f2", True)
+        commandIns.Parameters.AddWithValue("@f2", User.Identity.Name)
         commandIns.ExecuteNonQuery()
         commandIns.Dispose()
         meth_Desc.text = ""
@@ -408,7 +439,7 @@ Public Class AddRecipe
         Dim sql As String = "SELECT * FROM METHOD WHERE METHOD_TEMP=@f1"
         Dim command As New OleDb.OleDbCommand(sql, connectionIng)
         command.CommandType = CommandType.Text
-        command.Parameters.AddWithValue("@f1", True)
+        command.Parameters.AddWithValue("@f1", User.Identity.Name)
         Dim data_read As OleDb.OleDbDataReader = command.ExecuteReader()
         grd_Method.DataSource = data_read
         grd_Method.DataBind()

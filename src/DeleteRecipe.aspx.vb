@@ -9,12 +9,27 @@ Public Class DeleteRecipe
         If Request.Params("ID") = "" Then
             Response.Redirect("Profile.aspx?User=" & User.Identity.Name) ' everything start from the beginning ...
         End If
-        If Not IsPostBack Then ' get referrer site
+        If Not IsPostBack And Request.UrlReferrer IsNot Nothing Then ' get referrer site
             referrersite = Request.UrlReferrer.ToString()
         End If
 
         Dim short_rec_id As String
         short_rec_id = Request.QueryString("ID")
+
+        ' ====== ONLY THE RECIPE'S COOK OR AN ADMINISTRATOR DELETES IT =====
+        Dim myConnection7 As OleDbConnection = New OleDbConnection( _
+        System.Configuration.ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
+        Dim myCommand7 As OleDbCommand = New OleDbCommand("SELECT * FROM RECIPE WHERE REC_ID=@f1 AND USER_ID IN (SELECT PROFILE_ID FROM PROFILE WHERE USER_UNAME=@f2)", myConnection7)
+        myCommand7.Parameters.AddWithValue("@f1", short_rec_id)
+        myCommand7.Parameters.AddWithValue("@f2", User.Identity.Name)
+        myConnection7.Open()
+        Dim isCook As Boolean = myCommand7.ExecuteReader().HasRows
+        myCommand7.Dispose()
+        myConnection7.Close()
+        myConnection7.Dispose()
+        If Not isCook And Not User.IsInRole("administrator") Then
+            Response.Redirect("Profile.aspx?User=" & User.Identity.Name)
+        End If
 
         ' ====== DELETE GALLERY ITEM(S) =====
         Dim myConnection As OleDbConnection = New OleDbConnection( _

@@ -46,7 +46,7 @@
         </asp:GridView>
     </asp:PlaceHolder>
     <asp:Button ID="btnChangeIngredients" runat="server" Text="Change ingredients" CausesValidation="false" />
-    <asp:PlaceHolder ID="plc_EditIngredientsPt1" runat="server"><p>The old ingredients are gone: add the new ones.</p></asp:PlaceHolder>
+    <asp:PlaceHolder ID="plc_EditIngredientsPt1" runat="server"><p>The old ingredients go when you save: add the new ones.</p></asp:PlaceHolder>
     <asp:PlaceHolder ID="plc_EditIngredientsPt2" runat="server">
         <p>Quantity: <asp:TextBox ID="ing_Qty" runat="server" /> Ingredient: <asp:TextBox ID="ing_Desc" runat="server" />
             <asp:Button ID="btn_AddToIngredients" runat="server" Text="Add ingredient" CausesValidation="false" /></p>
@@ -67,7 +67,7 @@
         </asp:GridView>
     </asp:PlaceHolder>
     <asp:Button ID="btnChangeMethods" runat="server" Text="Change method" CausesValidation="false" />
-    <asp:PlaceHolder ID="plc_EditMethodsPt1" runat="server"><p>The old steps are gone: add the new ones.</p></asp:PlaceHolder>
+    <asp:PlaceHolder ID="plc_EditMethodsPt1" runat="server"><p>The old steps go when you save: add the new ones.</p></asp:PlaceHolder>
     <asp:PlaceHolder ID="plc_EditMethodsPt2" runat="server">
         <p>Step: <asp:TextBox ID="meth_Desc" runat="server" TextMode="MultiLine" />
             <asp:Button ID="btn_AddToMethods" runat="server" Text="Add step" CausesValidation="false" /></p>
@@ -92,7 +92,7 @@
         </asp:GridView>
     </asp:PlaceHolder>
     <asp:Button ID="btnChangePhotos" runat="server" Text="Change photos" CausesValidation="false" />
-    <asp:PlaceHolder ID="plc_EditPhotosPt1" runat="server"><p>The old photos are gone: add the new ones and select the main one.</p></asp:PlaceHolder>
+    <asp:PlaceHolder ID="plc_EditPhotosPt1" runat="server"><p>The old photos go when you save: add the new ones and select the main one.</p></asp:PlaceHolder>
     <asp:PlaceHolder ID="plc_EditPhotosPt2" runat="server">
         <p><asp:FileUpload ID="fup_Gallery" runat="server" />
             <asp:Button ID="btn_AddToGallery" runat="server" Text="Add photo" CausesValidation="false" /></p>

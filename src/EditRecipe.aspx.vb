@@ -10,7 +10,15 @@ Imports System.Configuration
 
 Public Class EditRecipe
     Inherits System.Web.UI.Page
-    Public Shared editTags As Boolean = False
+    'kept in the page's view state, so it holds for this user's page between postbacks
+    Public Property editTags As Boolean
+        Get
+            Return CBool(ViewState("editTags"))
+        End Get
+        Set(value As Boolean)
+            ViewState("editTags") = value
+        End Set
+    End Property
 
     'Load page, if request param is null go back to index
     'else populates page with details from database
@@ -19,6 +27,20 @@ Public Class EditRecipe
         'Redirects user if parameters are wrong
 
         If Request.Params("ID") = "" Then
+            Response.Redirect("Default.aspx")
+        End If
+
+        'Only the recipe's cook or an administrator edits it
+
+        Dim connCook As New OleDb.OleDbConnection(ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
+        Dim commandCook As New OleDb.OleDbCommand("SELECT * from RECIPE WHERE REC_ID=@f1 AND USER_ID IN (SELECT PROFILE_ID FROM PROFILE WHERE USER_UNAME=@f2)", connCook)
+        commandCook.Parameters.AddWithValue("@f1", Request.QueryString("ID"))
+        commandCook.Parameters.AddWithValue("@f2", User.Identity.Name)
+        connCook.Open()
+        Dim isCook As Boolean = commandCook.ExecuteReader().HasRows
+        connCook.Close()
+        connCook.Dispose()
+        If Not isCook And Not User.IsInRole("administrator") Then
             Response.Redirect("Default.aspx")
         End If
 
@@ -91,6 +113,8 @@ Public Class EditRecipe
                 End If
 
             End If
+            conn.Close()
+            conn.Dispose()
 
             Dim conn2 As New OleDb.OleDbConnection(ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
             Dim sqlStatement2 As String = "SELECT * from RECIPE_TAG_TAGNAME_VIEW WHERE REC_ID=@f1"
@@ -110,6 +134,8 @@ Public Class EditRecipe
                     currentTagString = currentTagString + "," & reader2("TAG")
                 End If
             End While
+            conn2.Close()
+            conn2.Dispose()
 
             tb_CurrentTags.Enabled = False
             tb_CurrentTags.Text = currentTagString
@@ -152,6 +178,18 @@ Public Class EditRecipe
         If editTags = True Then
             Dim tagsArray As String()
 
+            'delete all the old tag for this recipe
+            Dim connTagDelete As New OleDb.OleDbConnection(ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
+            Dim sqlStatementTagDelete As String = "DELETE from RECIPE_TAG where REC_ID=@f1 "
+            Dim commandTagDelete As New OleDb.OleDbCommand(sqlStatementTagDelete, connTagDelete)
+            commandTagDelete.CommandType = Data.CommandType.Text
+            commandTagDelete.Parameters.AddWithValue("@f1", Request.QueryString("ID"))
+            connTagDelete.Open()
+            commandTagDelete.ExecuteNonQuery()
+            commandTagDelete.Dispose()
+            connTagDelete.Close()
+            connTagDelete.Dispose()
+
             Dim connTag As New OleDb.OleDbConnection(ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
 
             Dim sqlStatementTag As String = "INSERT into RECIPE_TAG(REC_ID,TAG_ID) Values (@f1,@f2)"
@@ -170,6 +208,8 @@ Public Class EditRecipe
                 End If
 
             Next
+            connTag.Close()
+            connTag.Dispose()
 
             tagsArray = tb_RecipeNewTags.Text.Split(",")
 
@@ -190,6 +230,7 @@ Public Class EditRecipe
                     reader.Read()
 
                     Dim my_New_Tag_ID = reader.GetValue(0)
+                    reader.Close()
 
                     Dim commandTagCreateLink As New OleDb.OleDbCommand(sqlStatementTag, conn)
                     commandTagCreateLink.CommandType = Data.CommandType.Text
@@ -204,6 +245,23 @@ Public Class EditRecipe
             ' End user define new tag
 
         End If
+        conn.Close()
+        conn.Dispose()
+
+        'the old ingredients go when the user has changed them
+
+        If ViewState("editIngredients") Then
+            Dim connIngredientsDelete As New OleDb.OleDbConnection(ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
+            Dim sqlStatementIngredientsDelete As String = "DELETE from INGREDIENT where REC_ID=@f1 "
+            Dim commandIngredientsDelete As New OleDb.OleDbCommand(sqlStatementIngredientsDelete, connIngredientsDelete)
+            commandIngredientsDelete.CommandType = Data.CommandType.Text
+            commandIngredientsDelete.Parameters.AddWithValue("@f1", Request.QueryString("ID"))
+            connIngredientsDelete.Open()
+            commandIngredientsDelete.ExecuteNonQuery()
+            commandIngredientsDelete.Dispose()
+            connIngredientsDelete.Close()
+            connIngredientsDelete.Dispose()
+        End If
 
         'linking ingredients to this recipe_ID
 
@@ -214,9 +272,26 @@ Public Class EditRecipe
         command1.CommandType = Data.CommandType.Text
         command1.Parameters.AddWithValue("@f1", Request.QueryString("ID"))
         command1.Parameters.AddWithValue("@f2", False)
-        command1.Parameters.AddWithValue("@f3", True)
+        command1.Parameters.AddWithValue("@f3", User.Identity.Name)
         conn1.Open()
         command1.ExecuteNonQuery()
+        conn1.Close()
+        conn1.Dispose()
+
+        'the old methods go when the user has changed them
+
+        If ViewState("editMethods") Then
+            Dim connMethodsDelete As New OleDb.OleDbConnection(ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
+            Dim sqlStatementMethodsDelete As String = "DELETE from METHOD where REC_ID=@f1 "
+            Dim commandMethodsDelete As New OleDb.OleDbCommand(sqlStatementMethodsDelete, connMethodsDelete)
+            commandMethodsDelete.CommandType = Data.CommandType.Text
+            commandMethodsDelete.Parameters.AddWithValue("@f1", Request.QueryString("ID"))
+            connMethodsDelete.Open()
+            commandMethodsDelete.ExecuteNonQuery()
+            commandMethodsDelete.Dispose()
+            connMethodsDelete.Close()
+            connMethodsDelete.Dispose()
+        End If
 
         'linking methods to this recipe_ID
 
@@ -227,9 +302,26 @@ Public Class EditRecipe
         command2.CommandType = Data.CommandType.Text
         command2.Parameters.AddWithValue("@f1", Request.QueryString("ID"))
         command2.Parameters.AddWithValue("@f2", False)
-        command2.Parameters.AddWithValue("@f3", True)
+        command2.Parameters.AddWithValue("@f3", User.Identity.Name)
         conn2.Open()
         command2.ExecuteNonQuery()
+        conn2.Close()
+        conn2.Dispose()
+
+        'the old photos go when the user has changed them
+
+        If ViewState("editPhotos") Then
+            Dim connPhotosDelete As New OleDb.OleDbConnection(ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
+            Dim sqlStatementPhotosDelete As String = "DELETE from GALLERY where RECIPE_ID=@f1 "
+            Dim commandPhotosDelete As New OleDb.OleDbCommand(sqlStatementPhotosDelete, connPhotosDelete)
+            commandPhotosDelete.CommandType = Data.CommandType.Text
+            commandPhotosDelete.Parameters.AddWithValue("@f1", Request.QueryString("ID"))
+            connPhotosDelete.Open()
+            commandPhotosDelete.ExecuteNonQuery()
+            commandPhotosDelete.Dispose()
+            connPhotosDelete.Close()
+            connPhotosDelete.Dispose()
+        End If
 
         'linking photos to this recipe_ID
 
@@ -240,9 +332,11 @@ Public Class EditRecipe
         command3.CommandType = Data.CommandType.Text
         command3.Parameters.AddWithValue("@f1", Request.QueryString("ID"))
         command3.Parameters.AddWithValue("@f2", False)
-        command3.Parameters.AddWithValue("@f3", True)
+        command3.Parameters.AddWithValue("@f3", User.Identity.Name)
         conn3.Open()
         command3.ExecuteNonQuery()
+        conn3.Close()
+        conn3.Dispose()
 
         ' setting the mainImageGallery
         Dim row As GridViewRow = grd_NewPhotos.SelectedRow
@@ -260,6 +354,8 @@ Public Class EditRecipe
             command4.Parameters.AddWithValue("@f2", row.Cells(1).Text)
             conn4.Open()
             command4.ExecuteNonQuery()
+            conn4.Close()
+            conn4.Dispose()
 
             Dim conn5 As New OleDb.OleDbConnection(ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
             Dim sqlStatement5 As String = "SELECT * from GALLERY WHERE GALLERY_ID=@f1"
@@ -279,49 +375,42 @@ Public Class EditRecipe
                     receipeID = reader("RECIPE_ID")
                 End If
             End If
+            conn5.Close()
+            conn5.Dispose()
         End If
 
-        'setting the main image of this recipe
+        'setting the main image of this recipe, when one was selected
 
-        Dim conn6 As New OleDb.OleDbConnection(ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
+        If Not row Is Nothing Then
+            Dim conn6 As New OleDb.OleDbConnection(ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
 
-        Dim sqlStatement6 As String = "UPDATE RECIPE SET REC_IMAGE=@f1 WHERE REC_ID=@f2"
-        Dim command6 As New OleDb.OleDbCommand(sqlStatement6, conn6)
-        command6.CommandType = Data.CommandType.Text
-        command6.Parameters.AddWithValue("@f1", gellaryPath)
-        command6.Parameters.AddWithValue("@f2", receipeID)
-        conn6.Open()
-        command6.ExecuteNonQuery()
+            Dim sqlStatement6 As String = "UPDATE RECIPE SET REC_IMAGE=@f1 WHERE REC_ID=@f2"
+            Dim command6 As New OleDb.OleDbCommand(sqlStatement6, conn6)
+            command6.CommandType = Data.CommandType.Text
+            command6.Parameters.AddWithValue("@f1", gellaryPath)
+            command6.Parameters.AddWithValue("@f2", receipeID)
+            conn6.Open()
+            command6.ExecuteNonQuery()
+            conn6.Close()
+            conn6.Dispose()
+        End If
 
         Response.Redirect("~//Profile.aspx?User=" & HttpContext.Current.User.Identity.Name)
 
     End Sub
 
     'User change the tags
-    'deleting the tag from RECIPE_TAG table
+    'the old tags are deleted from RECIPE_TAG table when the recipe is saved
     'showing dropdown lists and text  box to receive a new tag
 
     Protected Sub btn_ChangeTags_Click(sender As Object, e As EventArgs) Handles btn_ChangeTags.Click
         plc_EditTags.Visible = True
         editTags = True
 
-        'delete all the old tag for this recipe
-        Dim conn As New OleDb.OleDbConnection(ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
-        Dim sqlStatement As String = "DELETE from RECIPE_TAG where REC_ID=@f1 "
-        Dim command As New OleDb.OleDbCommand(sqlStatement, conn)
-        command.CommandType = Data.CommandType.Text
-        command.Parameters.AddWithValue("@f1", Request.QueryString("ID"))
-        conn.Open()
-        command.ExecuteNonQuery()
-        command.Dispose()
-        conn.Close()
-        conn.Dispose()
-
-
     End Sub
 
     'User change the Ingredients
-    'deliting the Ingredients from INGREDIENT table
+    'the old Ingredients are deleted from INGREDIENT table when the recipe is saved
     'seting the current ingredient place holder to false
     'seting the new ingredient place holder to true
 
@@ -331,23 +420,12 @@ Public Class EditRecipe
         plc_CurrentIngredients.Visible = False
         plc_IngredientsNew.Visible = True
         btnChangeIngredients.Visible = False
-
-
-        Dim conn As New OleDb.OleDbConnection(ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
-        Dim sqlStatement As String = "DELETE from INGREDIENT where REC_ID=@f1 "
-        Dim command As New OleDb.OleDbCommand(sqlStatement, conn)
-        command.CommandType = Data.CommandType.Text
-        command.Parameters.AddWithValue("@f1", Request.QueryString("ID"))
-        conn.Open()
-        command.ExecuteNonQuery()
-        command.Dispose()
-        conn.Close()
-        conn.Dispose()
+        ViewState("editIngredients") = True
 
     End Sub
 
     'User change the Methods
-    'deliting the methods from METHOD table
+    'the old methods are deleted from METHOD table when the recipe is saved
     'seting the current methods place holder to false
     'seting the new methods place holder to true
 
@@ -357,22 +435,12 @@ Public Class EditRecipe
         plc_CurrentMethods.Visible = False
         plc_NewMethods.Visible = True
         btnChangeMethods.Visible = False
-
-        Dim conn As New OleDb.OleDbConnection(ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
-        Dim sqlStatement As String = "DELETE from METHOD where REC_ID=@f1 "
-        Dim command As New OleDb.OleDbCommand(sqlStatement, conn)
-        command.CommandType = Data.CommandType.Text
-        command.Parameters.AddWithValue("@f1", Request.QueryString("ID"))
-        conn.Open()
-        command.ExecuteNonQuery()
-        command.Dispose()
-        conn.Close()
-        conn.Dispose()
+        ViewState("editMethods") = True
 
     End Sub
 
     'User change the photos
-    'deleting the gallery photo from GALLERY table
+    'the old gallery photos are deleted from GALLERY table when the recipe is saved
     'showing fileUpload control plus button gallery
     'hiding panel current photo
     'showing panel new photo
@@ -382,23 +450,13 @@ Public Class EditRecipe
         plc_CurrentPhotos.Visible = False
         plc_NewPhotos.Visible = True
         btnChangePhotos.Visible = False
-
-        Dim conn As New OleDb.OleDbConnection(ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
-        Dim sqlStatement As String = "DELETE from GALLERY where RECIPE_ID=@f1 "
-        Dim command As New OleDb.OleDbCommand(sqlStatement, conn)
-        command.CommandType = Data.CommandType.Text
-        command.Parameters.AddWithValue("@f1", Request.QueryString("ID"))
-        conn.Open()
-        command.ExecuteNonQuery()
-        command.Dispose()
-        conn.Close()
-        conn.Dispose()
+        ViewState("editPhotos") = True
 
         Dim conn1 As New OleDb.OleDbConnection(ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
         Dim sqlStatement1 As String = "DELETE from GALLERY where GALLERY_TEMP=@f1 "
         Dim command1 As New OleDb.OleDbCommand(sqlStatement1, conn1)
         command1.CommandType = Data.CommandType.Text
-        command1.Parameters.AddWithValue("@f1", True)
+        command1.Parameters.AddWithValue("@f1", User.Identity.Name)
         conn1.Open()
         command1.ExecuteNonQuery()
         command1.Dispose()
@@ -424,7 +482,7 @@ Public Class EditRecipe
         command.CommandType = Data.CommandType.Text
         command.Parameters.AddWithValue("@f1", ing_Qty.Text)
         command.Parameters.AddWithValue("@f2", ing_Desc.Text)
-        command.Parameters.AddWithValue("@f3", True)
+        command.Parameters.AddWithValue("@f3", User.Identity.Name)
         command.ExecuteNonQuery()
         command.Dispose()
 
@@ -434,7 +492,7 @@ Public Class EditRecipe
         Dim sqlStatement2 = "SELECT * FROM INGREDIENT WHERE ING_TEMP=@f1"
         Dim cemmand2 As New OleDb.OleDbCommand(sqlStatement2, connection)
         cemmand2.CommandType = Data.CommandType.Text
-        cemmand2.Parameters.AddWithValue("@f1", True)
+        cemmand2.Parameters.AddWithValue("@f1", User.Identity.Name)
         Dim drSteps As OleDb.OleDbDataReader = cemmand2.ExecuteReader
 
         grd_IngredientsNew.DataSource = drSteps
@@ -460,7 +518,7 @@ Public Class EditRecipe
         command = New OleDb.OleDbCommand(sqlStatement, connection)
         command.CommandType = Data.CommandType.Text
         command.Parameters.AddWithValue("@f1", meth_Desc.Text)
-        command.Parameters.AddWithValue("@f2", True)
+        command.Parameters.AddWithValue("@f2", User.Identity.Name)
         command.ExecuteNonQuery()
         command.Dispose()
 
@@ -469,7 +527,7 @@ Public Class EditRecipe
         Dim sqlStatement2 = "SELECT * FROM METHOD WHERE METHOD_TEMP=@f1"
         Dim cemmand2 As New OleDb.OleDbCommand(sqlStatement2, connection)
         cemmand2.CommandType = Data.CommandType.Text
-        cemmand2.Parameters.AddWithValue("@f1", True)
+        cemmand2.Parameters.AddWithValue("@f1", User.Identity.Name)
         Dim drSteps As OleDb.OleDbDataReader = cemmand2.ExecuteReader
 
         grd_MethodNew.DataSource = drSteps
@@ -507,6 +565,8 @@ Public Class EditRecipe
 
             uploadedImage.Dispose()
 
+        Else
+            Exit Sub
         End If
 
         Dim connectionInsert As New OleDb.OleDbConnection(ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
@@ -521,14 +581,14 @@ Public Class EditRecipe
         command.Parameters.AddWithValue("@f2", ImageSize)
         command.Parameters.AddWithValue("@f3", ImageWidth)
         command.Parameters.AddWithValue("@f4", ImageHeght)
-        command.Parameters.AddWithValue("@f5", True)
+        command.Parameters.AddWithValue("@f5", User.Identity.Name)
         command.ExecuteNonQuery()
         command.Dispose()
 
         Dim sqlStatement2 = "SELECT * FROM GALLERY WHERE GALLERY_TEMP=@f1"
         Dim command2 As New OleDb.OleDbCommand(sqlStatement2, connectionInsert)
         command2.CommandType = Data.CommandType.Text
-        command2.Parameters.AddWithValue("@f1", True)
+        command2.Parameters.AddWithValue("@f1", User.Identity.Name)
         Dim Value As OleDb.OleDbDataReader = command2.ExecuteReader
 
         grd_NewPhotos.DataSource = Value

@@ -14,6 +14,8 @@ Public Class AuthoringTests
         cook.Submit("meth_Desc", "Fill the roll.", "btn_AddToMethods", "Add step")
         cook.Upload("fup_Gallery", "btn_AddToGallery")
         cook.Submit("__EVENTTARGET", "ctl00$MainContent$grd_Gallery", "__EVENTARGUMENT", "Select$0")
+        ' Another cook who opens the page meanwhile starts afresh, and leaves maria's staged parts alone.
+        Browser.SignedIn("admin", "admin-bacon").Open("AddRecipe.aspx")
         Dim smoky As Match = Regex.Match(cook.Html, "name=""([^""]+)"" value=""(\d+)"" /><label for=""[^""]+"">smoky</label>")
         cook.Submit("tb_RecipeName", "Bacon Butty", "ddl_RecipeType", "2", "rbl_RecipeStars", "4", "tb_RecipeServes", "1", "tb_RecipeTime", "10",
                     "tb_RecipeDescription", "A roll full of bacon.", smoky.Groups(1).Value, smoky.Groups(2).Value, "tb_RecipeNewTags", "breakfast", "btn_AddRecipe", "Save recipe")
@@ -45,10 +47,22 @@ Public Class AuthoringTests
     <Fact>
     Public Sub EditRecipeReplacesItsFieldsTagsIngredientsStepsAndPhotos()
         Dim cook As Browser = Browser.SignedIn("maria", "maria-bacon")
+        cook.Open("EditRecipe.aspx?ID=6")
+        ' Changing the parts and then cancelling keeps them all.
+        For Each change As String In {"btnChangeIngredients", "btnChangeMethods", "btnChangePhotos", "btn_ChangeTags"}
+            cook.Submit(change, "Change")
+        Next
+        cook.Submit("btn_CancelRecipe", "Cancel")
         Dim form As String = cook.Open("EditRecipe.aspx?ID=6")
         Assert.Contains("value=""Bacon Cheese Bites""", form)
         Assert.Contains("value=""quick""", form)
         Assert.Contains("<td>100 g</td><td>cheddar</td>", form)
+        Assert.Contains("<td>Wrap the cheese.</td>", form)
+        ' Another cook's staged ingredient and photo stay theirs.
+        Dim other As Browser = Browser.SignedIn("admin", "admin-bacon")
+        other.Open("AddRecipe.aspx")
+        other.Submit("ing_Qty", "8", "ing_Desc", "streaky rashers", "btn_AddToIngredients", "Add ingredient")
+        Dim othersPhoto As String = Regex.Match(other.Upload("fup_Gallery", "btn_AddToGallery"), "Image/[0-9a-f-]+\.jpg").Value
         cook.Submit("btnChangeIngredients", "Change ingredients")
         cook.Submit("ing_Qty", "3", "ing_Desc", "brie wedges", "btn_AddToIngredients", "Add ingredient")
         cook.Submit("btnChangeMethods", "Change method")
@@ -69,8 +83,13 @@ Public Class AuthoringTests
         Assert.Matches("<div><img class=""gallery"" src='Image/[0-9a-f-]+\.jpg' alt=""photo"" /></div>", page)
         Assert.Matches("<div><a href='webForm3.aspx\?Tag=cheesy'>cheesy</a> <a href='webForm3.aspx\?Tag=sweet'>sweet</a> </div>", page)
         Assert.Equal("3", Db.Query("SELECT TYPE_ID FROM RECIPE WHERE REC_ID = 6"))
+        Assert.Equal("1|1", Db.Query($"SELECT (SELECT COUNT(*) FROM INGREDIENT WHERE ING_DESC = 'streaky rashers' AND REC_ID IS NULL) || '|' || " &
+                                     $"(SELECT COUNT(*) FROM GALLERY WHERE GALLERY_PATH = '{othersPhoto}' AND RECIPE_ID IS NULL)"))
         Dim noId As Browser = Browser.SignedIn("maria", "maria-bacon")
         noId.Open("EditRecipe.aspx")
+        Assert.Equal(Browser.Root & "Default.aspx", noId.Url)
+        ' Only its cook or an administrator edits a recipe.
+        noId.Open("EditRecipe.aspx?ID=3")
         Assert.Equal(Browser.Root & "Default.aspx", noId.Url)
     End Sub
 
@@ -79,11 +98,20 @@ Public Class AuthoringTests
         Dim cook As Browser = Browser.SignedIn("maria", "maria-bacon")
         Dim profile As String = cook.Open("Profile.aspx?User=maria")
         Assert.Contains("<a href=""DeleteRecipe.aspx?ID=1"">Delete</a>", profile)
+        ' Only its cook or an administrator deletes a recipe.
+        cook.Open("DeleteRecipe.aspx?ID=3")
+        Assert.Equal(Browser.Root & "Profile.aspx?User=maria", cook.Url)
+        Assert.Equal("1", Db.Query("SELECT COUNT(*) FROM RECIPE WHERE REC_ID = 3"))
         cook.Open("DeleteRecipe.aspx?ID=1")
         Assert.Equal(Browser.Root & "Profile.aspx?User=maria", cook.Url)
         For Each table As String In {"RECIPE WHERE REC_ID", "GALLERY WHERE RECIPE_ID", "COMMENT WHERE REC_ID", "RECIPEVIEWED WHERE RECIPE_ID", "INGREDIENT WHERE REC_ID", "RECIPE_TAG WHERE REC_ID", "RATING WHERE RECIPE_ID"}
             Assert.Equal("0", Db.Query($"SELECT COUNT(*) FROM {table} = 1"))
         Next
+        ' A delete opened from a typed address, with no page to go back to, ends on the home page.
+        Dim spare As String = Db.Query("INSERT INTO RECIPE (REC_NAME, USER_ID) VALUES ('Spare Rashers', 2); SELECT last_insert_rowid()")
+        cook.Open($"DeleteRecipe.aspx?ID={spare}", referrer:=False)
+        Assert.Equal(Browser.Root, cook.Url)
+        Assert.Equal("0", Db.Query($"SELECT COUNT(*) FROM RECIPE WHERE REC_ID = {spare}"))
     End Sub
 
 End Class
