@@ -79,7 +79,7 @@ Public Class ProfileTests
         cook.Open("DeleteComment.aspx")
         Assert.Equal(Browser.Root & "Profile.aspx?User=maria", cook.Url)
         ' Only its writer or an administrator deletes a comment.
-        Dim others As String = Db.Query("SELECT COMM_ID FROM COMMENT WHERE COMM_DESC = 'Lovely starter.'")
+        Dim others As String = Db.Query("INSERT INTO COMMENT (PROFILE_ID, COMM_DESC, COMM_DATE, REC_ID) VALUES (1, 'Lovely chops.', '2026-07-01', 4); SELECT last_insert_rowid()")
         cook.Open($"DeleteComment.aspx?ID={others}")
         Assert.Equal("1", Db.Query($"SELECT COUNT(*) FROM COMMENT WHERE COMM_ID = {others}"))
         ' With no page to go back to, the delete ends on the home page.
