@@ -28,7 +28,7 @@ Public Class BlockUser
         End If
 
         'grab the user name passed to us in the url
-        Dim userGUID As String = Request.QueryString("USER")
+        Dim username As String = Request.QueryString("USER")
         'add db reference
         Dim connection As New OleDbConnection(ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
         'update query that marks the user as blocked
@@ -39,7 +39,7 @@ Public Class BlockUser
 
         'add the parameters correctly to prevent sql injection
         a_command.Parameters.AddWithValue("@f1", True)
-        a_command.Parameters.AddWithValue("@f2", userGUID)
+        a_command.Parameters.AddWithValue("@f2", username)
 
         'open a connection to the db and execute the diretly with the params
         connection.Open()

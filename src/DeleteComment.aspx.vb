@@ -28,12 +28,12 @@ Public Class DeleteComment
         End If
 
         'grab the comment id passed to us in the url
-        Dim commentGUID As String = Request.QueryString("ID")
+        Dim commentID As String = Request.QueryString("ID")
 
         'only the comment's writer or an administrator deletes it
         Dim ownerConnection As New OleDbConnection(ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
         Dim ownerCommand As New OleDbCommand("SELECT * FROM COMMENT WHERE COMM_ID=@f1 AND PROFILE_ID IN (SELECT PROFILE_ID FROM PROFILE WHERE USER_UNAME=@f2)", ownerConnection)
-        ownerCommand.Parameters.AddWithValue("@f1", commentGUID)
+        ownerCommand.Parameters.AddWithValue("@f1", commentID)
         ownerCommand.Parameters.AddWithValue("@f2", User.Identity.Name)
         ownerConnection.Open()
         Dim isWriter As Boolean = ownerCommand.ExecuteReader().HasRows
@@ -52,7 +52,7 @@ Public Class DeleteComment
         a_command.CommandType = CommandType.Text
 
         'add the parameters correctly to prevent sql injection
-        a_command.Parameters.AddWithValue("@f1", commentGUID)
+        a_command.Parameters.AddWithValue("@f1", commentID)
 
         'open a connection to the db and execute the diretly with the params
         connection.Open()

@@ -26,12 +26,12 @@ Public Class DeleteRating
             RedirectUrl = Request.UrlReferrer.ToString()
         End If
 
-        Dim commentGUID As String = Request.QueryString("ID")
+        Dim ratingID As String = Request.QueryString("ID")
 
         'only the rating's rater or an administrator deletes it
         Dim ownerConnection As New OleDbConnection(ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
         Dim ownerCommand As New OleDbCommand("SELECT * FROM RATING WHERE RATING_ID=@f1 AND USER_ID IN (SELECT PROFILE_ID FROM PROFILE WHERE USER_UNAME=@f2)", ownerConnection)
-        ownerCommand.Parameters.AddWithValue("@f1", commentGUID)
+        ownerCommand.Parameters.AddWithValue("@f1", ratingID)
         ownerCommand.Parameters.AddWithValue("@f2", User.Identity.Name)
         ownerConnection.Open()
         Dim isRater As Boolean = ownerCommand.ExecuteReader().HasRows
@@ -44,35 +44,35 @@ Public Class DeleteRating
 
         'get the recipe id from the rating that we are deleting, which must then be passed to the statistics tables
         'check that the rating exists and grab the recipeID in the process
-        Dim passCon As New OleDbConnection(ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
-        Dim passLogin As String = "SELECT * FROM RATING WHERE RATING_ID=@f1"
+        Dim ratingCon As New OleDbConnection(ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
+        Dim ratingQuery As String = "SELECT * FROM RATING WHERE RATING_ID=@f1"
 
-        Dim isMemberCom As New OleDbCommand(passLogin, passCon)
-        isMemberCom.CommandType = CommandType.Text
-        isMemberCom.Parameters.AddWithValue("@f1", Request.Params("ID"))
-        passCon.Open()
-        Dim r_isMember As OleDbDataReader = isMemberCom.ExecuteReader()
+        Dim ratingCommand As New OleDbCommand(ratingQuery, ratingCon)
+        ratingCommand.CommandType = CommandType.Text
+        ratingCommand.Parameters.AddWithValue("@f1", Request.Params("ID"))
+        ratingCon.Open()
+        Dim ratingReader As OleDbDataReader = ratingCommand.ExecuteReader()
         Dim recipe_id As String = ""
 
-        If r_isMember.HasRows Then
-            r_isMember.Read()
-            If Not IsDBNull(r_isMember.Item("RECIPE_ID")) Then
-                recipe_id = r_isMember.Item("RECIPE_ID")
+        If ratingReader.HasRows Then
+            ratingReader.Read()
+            If Not IsDBNull(ratingReader.Item("RECIPE_ID")) Then
+                recipe_id = ratingReader.Item("RECIPE_ID")
             End If
 
         End If
 
         'close connection, dispose of objects
-        isMemberCom.Dispose()
-        passCon.Close()
-        passCon.Dispose()
+        ratingCommand.Dispose()
+        ratingCon.Close()
+        ratingCon.Dispose()
 
 
         Dim connection As New OleDbConnection(ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
         Dim sqlCommand As String = "DELETE from RATING where RATING_ID=@f1"
         Dim a_command As New OleDbCommand(sqlCommand, connection)
         a_command.CommandType = CommandType.Text
-        a_command.Parameters.AddWithValue("@f1", commentGUID)
+        a_command.Parameters.AddWithValue("@f1", ratingID)
         connection.Open()
         a_command.ExecuteNonQuery()
         a_command.Dispose()
@@ -83,9 +83,9 @@ Public Class DeleteRating
 
         'get the total average rating for the recipe in question
         Dim relationCon As New OleDbConnection(ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
-        Dim relationLogin As String = "SELECT * FROM STAT_TOTAL_AVG_RATING WHERE RECIPE_ID=@f1"
+        Dim relationQuery As String = "SELECT * FROM STAT_TOTAL_AVG_RATING WHERE RECIPE_ID=@f1"
 
-        Dim relationCommand As New OleDbCommand(relationLogin, relationCon)
+        Dim relationCommand As New OleDbCommand(relationQuery, relationCon)
         relationCommand.CommandType = CommandType.Text
         relationCommand.Parameters.AddWithValue("@f1", recipe_id)
         relationCon.Open()
@@ -109,9 +109,9 @@ Public Class DeleteRating
         relationCon.Dispose()
 
         Dim updateCon As New OleDbConnection(ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
-        Dim updateLogin As String = "UPDATE RECIPE SET REC_STARS=@f1,REC_STARSTIMES=@f2 WHERE REC_ID=@f3"
+        Dim updateQuery As String = "UPDATE RECIPE SET REC_STARS=@f1,REC_STARSTIMES=@f2 WHERE REC_ID=@f3"
 
-        Dim updateCommand As New OleDbCommand(updateLogin, updateCon)
+        Dim updateCommand As New OleDbCommand(updateQuery, updateCon)
         updateCommand.CommandType = CommandType.Text
         updateCommand.Parameters.AddWithValue("@f1", Val(avgRating))
         updateCommand.Parameters.AddWithValue("@f2", Val(totRating))

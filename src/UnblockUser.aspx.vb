@@ -14,10 +14,10 @@ Public Class UnblockUser
         'start block
         Dim connection As New OleDbConnection _
             (ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
-        Dim user As String
-        user = "UPDATE PROFILE SET USER_BLCKD=@f1 WHERE USER_UNAME=@f2"
+        Dim sqlCommand As String
+        sqlCommand = "UPDATE PROFILE SET USER_BLCKD=@f1 WHERE USER_UNAME=@f2"
 
-        Dim command As New OleDbCommand(user, connection)
+        Dim command As New OleDbCommand(sqlCommand, connection)
         command.CommandType = CommandType.Text
         command.Parameters.AddWithValue("@f1", False)
         command.Parameters.AddWithValue("@f2", username)
