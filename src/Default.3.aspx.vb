@@ -28,12 +28,12 @@ Public Class SiteManager
         htmlScript &= "data.addColumn('number', 'NumTypes');"
         htmlScript &= "data.addRows(["
 
-        Dim connStr As New OleDbConnection(System.Configuration.ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
+        Dim conn As New OleDbConnection(System.Configuration.ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
         Dim sqlStr As String = "SELECT * from STAT_RECIPE_BY_TYPE_VIEW"
-        Dim cmd As OleDbCommand = New OleDbCommand(sqlStr, connStr)
+        Dim cmd As OleDbCommand = New OleDbCommand(sqlStr, conn)
         cmd.CommandType = CommandType.Text
 
-        connStr.Open()
+        conn.Open()
 
         Dim results As OleDbDataReader = cmd.ExecuteReader()
         If (results.HasRows) Then
@@ -44,7 +44,7 @@ Public Class SiteManager
             End While
         End If
         results.Close()
-        connStr.Close()
+        conn.Close()
 
         ' Drops the comma after the last row, when a row was appended.
         htmlScript = htmlScript.TrimEnd(","c)
@@ -71,12 +71,12 @@ Public Class SiteManager
         htmlScript &= "['Month', 'Views'],"
 
 
-        Dim connStr As New OleDbConnection(System.Configuration.ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
+        Dim conn As New OleDbConnection(System.Configuration.ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
         Dim sqlStr As String = "SELECT * from STAT_RECIPEVIEWED_MONTH"
-        Dim cmd As OleDbCommand = New OleDbCommand(sqlStr, connStr)
+        Dim cmd As OleDbCommand = New OleDbCommand(sqlStr, conn)
         cmd.CommandType = CommandType.Text
 
-        connStr.Open()
+        conn.Open()
 
         Dim results As OleDbDataReader = cmd.ExecuteReader()
         If (results.HasRows) Then
@@ -85,7 +85,7 @@ Public Class SiteManager
             End While
         End If
         results.Close()
-        connStr.Close()
+        conn.Close()
 
         ' The comma after the last row stays, since JavaScript array literals accept it. With no
         ' rows, only the header row remains.
@@ -111,12 +111,12 @@ Public Class SiteManager
         ' names it recognises.
         htmlScript &= "['Country', 'Registered Users'],"
 
-        Dim connStr As New OleDbConnection(System.Configuration.ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
+        Dim conn As New OleDbConnection(System.Configuration.ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
         Dim sqlStr As String = "SELECT * from STAT_USERS_BY_COUNTRY"
-        Dim cmd As OleDbCommand = New OleDbCommand(sqlStr, connStr)
+        Dim cmd As OleDbCommand = New OleDbCommand(sqlStr, conn)
         cmd.CommandType = CommandType.Text
 
-        connStr.Open()
+        conn.Open()
 
         Dim results As OleDbDataReader = cmd.ExecuteReader()
         If (results.HasRows) Then
@@ -125,7 +125,7 @@ Public Class SiteManager
             End While
         End If
         results.Close()
-        connStr.Close()
+        conn.Close()
 
         htmlScript &= "]);"
         htmlScript &= "var options = {};"

@@ -83,18 +83,18 @@ Public Class Profile
             dbConn.Dispose()
 
             'SET THE COMMENTS COUNT. AN ALTERNATIVE TO THIS WOULD BE THE USE OF A DB BUILT-IN DATA RETURN VIA STORED PROC WHICH IS NOT POSSIBLE FOR THIS DB SETUP.
-            Dim dbQuery As OleDbConnection
+            Dim dbQueryConn As OleDbConnection
             Dim dbQueryS As String
             Dim userReading As OleDbDataReader
             Dim dbComm As OleDbCommand
 
             'GET INFO
-            dbQuery = New OleDbConnection(ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
+            dbQueryConn = New OleDbConnection(ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
             ' The view returns one count row per user. A user with no comments has no row, which
             ' is handled below as 0.
             dbQueryS = "SELECT * from NUM_COMMENTS_VIEW WHERE USER_UNAME=@f1"
 
-            dbComm = New OleDbCommand(dbQueryS, dbQuery)
+            dbComm = New OleDbCommand(dbQueryS, dbQueryConn)
             dbComm.CommandType = CommandType.Text
 
             'VALIDATE THE USER NAME
@@ -107,7 +107,7 @@ Public Class Profile
                 dbComm.Parameters.AddWithValue("@f1", Request.Params.Item("User"))
 
                 'OPEN CONNECTION AND EXECUTE PARAMETERIZED STATEMENT
-                dbQuery.Open()
+                dbQueryConn.Open()
                 userReading = dbComm.ExecuteReader
 
                 'USER PREVIOUSLY LOGGED. USE HISTORICAL SAVED DATA FROM DB
@@ -122,19 +122,19 @@ Public Class Profile
                 End If
             End If
             'CLOSE DB OBJECTS.
-            dbQuery.Close()
-            dbQuery.Dispose()
+            dbQueryConn.Close()
+            dbQueryConn.Dispose()
 
             'SET THE RECIPES COUNT. AN ALTERNATIVE TO THIS WOULD BE THE USE OF A DB BUILT-IN DATA RETURN VIA STORED PROC WHICH IS NOT POSSIBLE FOR THIS DB SETUP.
-            Dim dbQuery1 As OleDbConnection
+            Dim dbQueryConn1 As OleDbConnection
             Dim dbQueryS1 As String
             Dim userReading1 As OleDbDataReader
             Dim dbComm1 As OleDbCommand
             'GET INFO
-            dbQuery1 = New OleDbConnection(ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
+            dbQueryConn1 = New OleDbConnection(ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
             dbQueryS1 = "SELECT * from NUM_RECIPE_VIEW WHERE USER_UNAME=@f1"
 
-            dbComm1 = New OleDbCommand(dbQueryS1, dbQuery1)
+            dbComm1 = New OleDbCommand(dbQueryS1, dbQueryConn1)
             dbComm1.CommandType = CommandType.Text
 
             'VALIDATE THE USER NAME
@@ -144,7 +144,7 @@ Public Class Profile
                 dbComm1.Parameters.AddWithValue("@f1", Request.Params.Item("User"))
 
                 'OPEN CONNECTION AND EXECUTE PARAMETERIZED STATEMENT
-                dbQuery1.Open()
+                dbQueryConn1.Open()
                 userReading1 = dbComm1.ExecuteReader
 
                 'USER PREVIOUSLY LOGGED. USE HISTORICAL SAVED DATA FROM DB
@@ -158,20 +158,20 @@ Public Class Profile
                 End If
             End If
             'CLOSE DB OBJECTS.
-            dbQuery1.Close()
-            dbQuery1.Dispose()
+            dbQueryConn1.Close()
+            dbQueryConn1.Dispose()
 
             'SET THE RATINGS COUNT. AN ALTERNATIVE TO THIS WOULD BE THE USE OF A DB BUILT-IN DATA RETURN VIA STORED PROC WHICH IS NOT POSSIBLE FOR THIS DB SETUP.
-            Dim dbQuery2 As OleDbConnection
+            Dim dbQueryConn2 As OleDbConnection
             Dim dbQueryS2 As String
             Dim userReading2 As OleDbDataReader
             Dim dbComm2 As OleDbCommand
             'GET INFO
-            dbQuery2 = New OleDbConnection(ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
+            dbQueryConn2 = New OleDbConnection(ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
             ' This view supplies the user's rating total.
             dbQueryS2 = "SELECT * from STAT_TOTAL_RATING_USER WHERE USER_UNAME=@f1"
 
-            dbComm2 = New OleDbCommand(dbQueryS2, dbQuery2)
+            dbComm2 = New OleDbCommand(dbQueryS2, dbQueryConn2)
             dbComm2.CommandType = CommandType.Text
 
             'VALIDATE THE USER NAME
@@ -181,7 +181,7 @@ Public Class Profile
                 dbComm2.Parameters.AddWithValue("@f1", Request.Params.Item("User"))
 
                 'OPEN CONNECTION AND EXECUTE PARAMETERIZED STATEMENT
-                dbQuery2.Open()
+                dbQueryConn2.Open()
                 userReading2 = dbComm2.ExecuteReader
 
                 'USER PREVIOUSLY LOGGED. USE HISTORICAL SAVED DATA FROM DB
@@ -195,8 +195,8 @@ Public Class Profile
                 End If
             End If
             'CLOSE DB OBJECTS.
-            dbQuery2.Close()
-            dbQuery2.Dispose()
+            dbQueryConn2.Close()
+            dbQueryConn2.Dispose()
         End If
     End Sub
 

@@ -20,12 +20,12 @@ Public Class TestPage
         htmlScript &= "data.addColumn('number', 'NumTypes');"
         htmlScript &= "data.addRows(["
 
-        Dim connStr As New OleDbConnection(System.Configuration.ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
+        Dim conn As New OleDbConnection(System.Configuration.ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
         Dim sqlStr As String = "SELECT * from STAT_RECIPE_BY_TYPE_VIEW"
-        Dim cmd As OleDbCommand = New OleDbCommand(sqlStr, connStr)
+        Dim cmd As OleDbCommand = New OleDbCommand(sqlStr, conn)
         cmd.CommandType = CommandType.Text
 
-        connStr.Open()
+        conn.Open()
 
         Dim results As OleDbDataReader = cmd.ExecuteReader()
         If (results.HasRows) Then
@@ -36,7 +36,7 @@ Public Class TestPage
             End While
         End If
         results.Close()
-        connStr.Close()
+        conn.Close()
 
         ' Removes the final row's comma, when a row was read.
         htmlScript = htmlScript.TrimEnd(","c)
