@@ -189,17 +189,17 @@ Public Class AddRecipe
 
         'Updating gallery images
         '-------------------------------
-            Dim connectionDelGal As New OleDb.OleDbConnection(System.Configuration.ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
-            Dim sqlDelGal As String = "UPDATE GALLERY SET RECIPE_ID=@f1,GALLERY_TEMP=@f2 WHERE GALLERY_TEMP=@f3"
-            Dim commandDelGal As New OleDb.OleDbCommand(sqlDelGal, connectionDelGal)
-            commandDelGal.CommandType = CommandType.Text
-            commandDelGal.Parameters.AddWithValue("@f1", intRecId)
-            commandDelGal.Parameters.AddWithValue("@f2", False)
-            commandDelGal.Parameters.AddWithValue("@f3", User.Identity.Name)
-            connectionDelGal.Open()
-            commandDelGal.ExecuteNonQuery()
-            connectionDelGal.Close()
-            connectionDelGal.Dispose()
+            Dim connectionLinkGal As New OleDb.OleDbConnection(System.Configuration.ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
+            Dim sqlLinkGal As String = "UPDATE GALLERY SET RECIPE_ID=@f1,GALLERY_TEMP=@f2 WHERE GALLERY_TEMP=@f3"
+            Dim commandLinkGal As New OleDb.OleDbCommand(sqlLinkGal, connectionLinkGal)
+            commandLinkGal.CommandType = CommandType.Text
+            commandLinkGal.Parameters.AddWithValue("@f1", intRecId)
+            commandLinkGal.Parameters.AddWithValue("@f2", False)
+            commandLinkGal.Parameters.AddWithValue("@f3", User.Identity.Name)
+            connectionLinkGal.Open()
+            commandLinkGal.ExecuteNonQuery()
+            connectionLinkGal.Close()
+            connectionLinkGal.Dispose()
 
             Dim selectedgallery As GridViewRow = grd_Gallery.SelectedRow
             Dim gallpath As String = ""
@@ -257,31 +257,31 @@ Public Class AddRecipe
 
         'Updating ingredients
         '-------------------------------
-            Dim connectionDelIng As New OleDb.OleDbConnection(System.Configuration.ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
-            Dim sqlDelIng As String = "UPDATE INGREDIENT SET REC_ID=@f1,ING_TEMP=@f2 WHERE ING_TEMP=@f3"
-            Dim commandDelIng As New OleDb.OleDbCommand(sqlDelIng, connectionDelIng)
-            commandDelIng.CommandType = CommandType.Text
-            commandDelIng.Parameters.AddWithValue("@f1", intRecId)
-            commandDelIng.Parameters.AddWithValue("@f2", False)
-            commandDelIng.Parameters.AddWithValue("@f3", User.Identity.Name)
-            connectionDelIng.Open()
-            commandDelIng.ExecuteNonQuery()
-            connectionDelIng.Close()
-            connectionDelIng.Dispose()
+            Dim connectionLinkIng As New OleDb.OleDbConnection(System.Configuration.ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
+            Dim sqlLinkIng As String = "UPDATE INGREDIENT SET REC_ID=@f1,ING_TEMP=@f2 WHERE ING_TEMP=@f3"
+            Dim commandLinkIng As New OleDb.OleDbCommand(sqlLinkIng, connectionLinkIng)
+            commandLinkIng.CommandType = CommandType.Text
+            commandLinkIng.Parameters.AddWithValue("@f1", intRecId)
+            commandLinkIng.Parameters.AddWithValue("@f2", False)
+            commandLinkIng.Parameters.AddWithValue("@f3", User.Identity.Name)
+            connectionLinkIng.Open()
+            commandLinkIng.ExecuteNonQuery()
+            connectionLinkIng.Close()
+            connectionLinkIng.Dispose()
         '-------------------------------
         'Updating Method
         '-------------------------------
-            Dim connectionDelMeth As New OleDb.OleDbConnection(System.Configuration.ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
-            Dim sqlDelMeth As String = "UPDATE METHOD SET REC_ID=@f1,METHOD_TEMP=@f2 WHERE METHOD_TEMP=@f3"
-            Dim commandDelMeth As New OleDb.OleDbCommand(sqlDelMeth, connectionDelMeth)
-            commandDelMeth.CommandType = CommandType.Text
-            commandDelMeth.Parameters.AddWithValue("@f1", intRecId)
-            commandDelMeth.Parameters.AddWithValue("@f2", False)
-            commandDelMeth.Parameters.AddWithValue("@f3", User.Identity.Name)
-            connectionDelMeth.Open()
-            commandDelMeth.ExecuteNonQuery()
-            connectionDelMeth.Close()
-            connectionDelMeth.Dispose()
+            Dim connectionLinkMeth As New OleDb.OleDbConnection(System.Configuration.ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
+            Dim sqlLinkMeth As String = "UPDATE METHOD SET REC_ID=@f1,METHOD_TEMP=@f2 WHERE METHOD_TEMP=@f3"
+            Dim commandLinkMeth As New OleDb.OleDbCommand(sqlLinkMeth, connectionLinkMeth)
+            commandLinkMeth.CommandType = CommandType.Text
+            commandLinkMeth.Parameters.AddWithValue("@f1", intRecId)
+            commandLinkMeth.Parameters.AddWithValue("@f2", False)
+            commandLinkMeth.Parameters.AddWithValue("@f3", User.Identity.Name)
+            connectionLinkMeth.Open()
+            commandLinkMeth.ExecuteNonQuery()
+            connectionLinkMeth.Close()
+            connectionLinkMeth.Dispose()
         '-------------------------------
 
 
@@ -328,7 +328,7 @@ Public Class AddRecipe
 
         'get size and dimensions of image
         Dim intSize As Integer = 0
-        Dim intHight As Integer = 0
+        Dim intHeight As Integer = 0
         Dim intWidth As Integer = 0
 
         'Inserting dynamic Image file name -----------------------------------------
@@ -348,7 +348,7 @@ Public Class AddRecipe
                 Dim imgObject As System.Drawing.Image = System.Drawing.Image.FromFile(mapSource)  'Create an instance of System.Drawing.Image.
 
                 'Define image height/width as integer value
-                intHight = imgObject.Size.Height
+                intHeight = imgObject.Size.Height
                 intWidth = imgObject.Size.Width
 
                 'dispose object
@@ -370,15 +370,15 @@ Public Class AddRecipe
         commandInsGallery.Parameters.AddWithValue("@f1", "Image/" & filename)
         commandInsGallery.Parameters.AddWithValue("@f2", intSize)
         commandInsGallery.Parameters.AddWithValue("@f3", intWidth)
-        commandInsGallery.Parameters.AddWithValue("@f4", intHight)
+        commandInsGallery.Parameters.AddWithValue("@f4", intHeight)
         commandInsGallery.Parameters.AddWithValue("@f5", User.Identity.Name)
         commandInsGallery.ExecuteNonQuery()
         commandInsGallery.Dispose()
 
         'retrieve data from db---------------------------------------------
 
-        Dim sqlGalleryRetrive As String = "SELECT * FROM GALLERY WHERE GALLERY_TEMP=@f1"
-        Dim commandGalleryRetrieve As New OleDb.OleDbCommand(sqlGalleryRetrive, connectGallery)
+        Dim sqlGalleryRetrieve As String = "SELECT * FROM GALLERY WHERE GALLERY_TEMP=@f1"
+        Dim commandGalleryRetrieve As New OleDb.OleDbCommand(sqlGalleryRetrieve, connectGallery)
         commandGalleryRetrieve.CommandType = CommandType.Text
         commandGalleryRetrieve.Parameters.AddWithValue("@f1", User.Identity.Name)
         Dim data_read As OleDb.OleDbDataReader = commandGalleryRetrieve.ExecuteReader()
@@ -422,13 +422,13 @@ Public Class AddRecipe
 
     End Sub
     Protected Sub btn_AddToMethods_Click(sender As Object, e As EventArgs) Handles btn_AddToMethods.Click
-        Dim connectionIng As New OleDb.OleDbConnection(System.Configuration.ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
-        connectionIng.Open()
+        Dim connectionMeth As New OleDb.OleDbConnection(System.Configuration.ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
+        connectionMeth.Open()
 
 
         'insert to database
         Dim sqlIns As String = "INSERT INTO METHOD (METHOD_DESC,METHOD_TEMP) VALUES (@f1,@f2)"
-        Dim commandIns As New OleDb.OleDbCommand(sqlIns, connectionIng)
+        Dim commandIns As New OleDb.OleDbCommand(sqlIns, connectionMeth)
         commandIns.CommandType = CommandType.Text
         commandIns.Parameters.AddWithValue("@f1", meth_Desc.Text)
         commandIns.Parameters.AddWithValue("@f2", User.Identity.Name)
@@ -437,15 +437,15 @@ Public Class AddRecipe
         meth_Desc.text = ""
         'retrieve data from db---------------------------------------------
         Dim sql As String = "SELECT * FROM METHOD WHERE METHOD_TEMP=@f1"
-        Dim command As New OleDb.OleDbCommand(sql, connectionIng)
+        Dim command As New OleDb.OleDbCommand(sql, connectionMeth)
         command.CommandType = CommandType.Text
         command.Parameters.AddWithValue("@f1", User.Identity.Name)
         Dim data_read As OleDb.OleDbDataReader = command.ExecuteReader()
         grd_Method.DataSource = data_read
         grd_Method.DataBind()
 
-        connectionIng.Close()
-        connectionIng.Dispose()
+        connectionMeth.Close()
+        connectionMeth.Dispose()
 
 
     End Sub

@@ -229,13 +229,13 @@ Public Class EditRecipe
                     reader = command2TagCreate.ExecuteReader()
                     reader.Read()
 
-                    Dim my_New_Tag_ID = reader.GetValue(0)
+                    Dim newTagID = reader.GetValue(0)
                     reader.Close()
 
                     Dim commandTagCreateLink As New OleDb.OleDbCommand(sqlStatementTag, conn)
                     commandTagCreateLink.CommandType = Data.CommandType.Text
                     commandTagCreateLink.Parameters.AddWithValue("@f1", Request.QueryString("ID"))
-                    commandTagCreateLink.Parameters.AddWithValue("@f2", my_New_Tag_ID)
+                    commandTagCreateLink.Parameters.AddWithValue("@f2", newTagID)
                     commandTagCreateLink.ExecuteNonQuery()
 
                 End If
@@ -340,8 +340,8 @@ Public Class EditRecipe
 
         ' setting the mainImageGallery
         Dim row As GridViewRow = grd_NewPhotos.SelectedRow
-        Dim gellaryPath As String = ""
-        Dim receipeID As String = ""
+        Dim galleryPath As String = ""
+        Dim galleryRecipeID As String = ""
 
 
         If Not row Is Nothing Then
@@ -369,10 +369,10 @@ Public Class EditRecipe
             If reader.HasRows Then
                 reader.Read()
                 If Not IsDBNull(reader("GALLERY_PATH")) Then
-                    gellaryPath = reader("GALLERY_PATH")
+                    galleryPath = reader("GALLERY_PATH")
                 End If
                 If Not IsDBNull(reader("RECIPE_ID")) Then
-                    receipeID = reader("RECIPE_ID")
+                    galleryRecipeID = reader("RECIPE_ID")
                 End If
             End If
             conn5.Close()
@@ -387,8 +387,8 @@ Public Class EditRecipe
             Dim sqlStatement6 As String = "UPDATE RECIPE SET REC_IMAGE=@f1 WHERE REC_ID=@f2"
             Dim command6 As New OleDb.OleDbCommand(sqlStatement6, conn6)
             command6.CommandType = Data.CommandType.Text
-            command6.Parameters.AddWithValue("@f1", gellaryPath)
-            command6.Parameters.AddWithValue("@f2", receipeID)
+            command6.Parameters.AddWithValue("@f1", galleryPath)
+            command6.Parameters.AddWithValue("@f2", galleryRecipeID)
             conn6.Open()
             command6.ExecuteNonQuery()
             conn6.Close()
@@ -490,12 +490,12 @@ Public Class EditRecipe
         ing_Desc.Text = ""
 
         Dim sqlStatement2 = "SELECT * FROM INGREDIENT WHERE ING_TEMP=@f1"
-        Dim cemmand2 As New OleDb.OleDbCommand(sqlStatement2, connection)
-        cemmand2.CommandType = Data.CommandType.Text
-        cemmand2.Parameters.AddWithValue("@f1", User.Identity.Name)
-        Dim drSteps As OleDb.OleDbDataReader = cemmand2.ExecuteReader
+        Dim command2 As New OleDb.OleDbCommand(sqlStatement2, connection)
+        command2.CommandType = Data.CommandType.Text
+        command2.Parameters.AddWithValue("@f1", User.Identity.Name)
+        Dim drIngredients As OleDb.OleDbDataReader = command2.ExecuteReader
 
-        grd_IngredientsNew.DataSource = drSteps
+        grd_IngredientsNew.DataSource = drIngredients
         grd_IngredientsNew.DataBind()
 
         connection.Close()
@@ -506,7 +506,7 @@ Public Class EditRecipe
     'Adding method to METHOD table
     'populating grd_MethodNew data from db
 
-    Protected Sub btn_btn_AddToMethods_Click(sender As Object, e As EventArgs) Handles btn_AddToMethods.Click
+    Protected Sub btn_AddToMethods_Click(sender As Object, e As EventArgs) Handles btn_AddToMethods.Click
         plc_EditMethodsPt1.Visible = False
         plc_NewMethods.Visible = True
 
@@ -525,10 +525,10 @@ Public Class EditRecipe
         meth_Desc.Text = ""
 
         Dim sqlStatement2 = "SELECT * FROM METHOD WHERE METHOD_TEMP=@f1"
-        Dim cemmand2 As New OleDb.OleDbCommand(sqlStatement2, connection)
-        cemmand2.CommandType = Data.CommandType.Text
-        cemmand2.Parameters.AddWithValue("@f1", User.Identity.Name)
-        Dim drSteps As OleDb.OleDbDataReader = cemmand2.ExecuteReader
+        Dim command2 As New OleDb.OleDbCommand(sqlStatement2, connection)
+        command2.CommandType = Data.CommandType.Text
+        command2.Parameters.AddWithValue("@f1", User.Identity.Name)
+        Dim drSteps As OleDb.OleDbDataReader = command2.ExecuteReader
 
         grd_MethodNew.DataSource = drSteps
         grd_MethodNew.DataBind()
@@ -546,21 +546,21 @@ Public Class EditRecipe
         plc_NewPhotos.Visible = True
 
         Dim ImageSize As Integer = 0
-        Dim ImageHeght As Integer = 0
+        Dim ImageHeight As Integer = 0
         Dim ImageWidth As Integer = 0
 
         Dim GalleryImage As Guid = Guid.NewGuid()
-        Dim GalleryImageSring As String = GalleryImage.ToString() + ".jpg"
+        Dim GalleryImageString As String = GalleryImage.ToString() + ".jpg"
 
         If fup_Gallery.HasFile Then
-            fup_Gallery.SaveAs(Request.MapPath("Image") & "/" & GalleryImageSring)
+            fup_Gallery.SaveAs(Request.MapPath("Image") & "/" & GalleryImageString)
 
-            Dim fInfo As FileInfo = My.Computer.FileSystem.GetFileInfo(Request.MapPath("Image") & "/" & GalleryImageSring)
+            Dim fInfo As FileInfo = My.Computer.FileSystem.GetFileInfo(Request.MapPath("Image") & "/" & GalleryImageString)
             ImageSize = fInfo.Length
 
-            Dim fullSizePath As String = Request.MapPath("Image") & "/" & GalleryImageSring
+            Dim fullSizePath As String = Request.MapPath("Image") & "/" & GalleryImageString
             Dim uploadedImage As Drawing.Image = Drawing.Image.FromFile(fullSizePath)
-            ImageHeght = uploadedImage.Size.Height
+            ImageHeight = uploadedImage.Size.Height
             ImageWidth = uploadedImage.Size.Width
 
             uploadedImage.Dispose()
@@ -577,10 +577,10 @@ Public Class EditRecipe
 
         command = New OleDb.OleDbCommand(sqlStatementInsert, connectionInsert)
         command.CommandType = Data.CommandType.Text
-        command.Parameters.AddWithValue("@f1", "Image/" & GalleryImageSring)
+        command.Parameters.AddWithValue("@f1", "Image/" & GalleryImageString)
         command.Parameters.AddWithValue("@f2", ImageSize)
         command.Parameters.AddWithValue("@f3", ImageWidth)
-        command.Parameters.AddWithValue("@f4", ImageHeght)
+        command.Parameters.AddWithValue("@f4", ImageHeight)
         command.Parameters.AddWithValue("@f5", User.Identity.Name)
         command.ExecuteNonQuery()
         command.Dispose()
@@ -589,9 +589,9 @@ Public Class EditRecipe
         Dim command2 As New OleDb.OleDbCommand(sqlStatement2, connectionInsert)
         command2.CommandType = Data.CommandType.Text
         command2.Parameters.AddWithValue("@f1", User.Identity.Name)
-        Dim Value As OleDb.OleDbDataReader = command2.ExecuteReader
+        Dim drPhotos As OleDb.OleDbDataReader = command2.ExecuteReader
 
-        grd_NewPhotos.DataSource = Value
+        grd_NewPhotos.DataSource = drPhotos
         grd_NewPhotos.DataBind()
 
         connectionInsert.Close()
