@@ -129,9 +129,6 @@ Public Class AddRecipe
         connectionQUser.Close()
         connectionQUser.Dispose()
 
-        'Inserting dynamic Image file name
-        Dim filename As String = Guid.NewGuid().ToString + ".jpg"
-
         'INSERT INTO RECIPE
             'Inserts the basic recipe details (Minus images) to the Database
             Dim connectionRec As New OleDb.OleDbConnection(System.Configuration.ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)

@@ -7,7 +7,6 @@ Public Class EditProfile
 
 
 
-            Dim PRICO_name As String = ""
             Dim CTRY_id As String = ""
             '============ GETTING PROFILE PERSONAL INFO =====================
             Dim myConnection As OleDbConnection = New OleDbConnection( _
@@ -53,9 +52,6 @@ Public Class EditProfile
                 End If
                 profile_Biography.Text = myReader.Item("USER_BIO").ToString()
 
-                If Not IsDBNull(myReader.Item("USER_PHOTO")) Then
-                    PRICO_name = "Image/" & myReader.Item("USER_PHOTO")
-                End If
                 profile_Image.ImageUrl = myReader.Item("USER_PHOTO").ToString()
 
             End If
@@ -89,13 +85,11 @@ Public Class EditProfile
 
 
     Protected Sub btn_PrSaveProfile_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_PrSaveProfile.Click
-        Dim PRICO_name As String = ""
+        Dim photoName As String = ""
         If fup_PrPhoto.HasFile Then
-            Dim X_Photo As New Guid
-            X_Photo = Guid.NewGuid()
-            PRICO_name = X_Photo.ToString & ".jpg"
+            photoName = Guid.NewGuid().ToString & ".jpg"
             If fup_PrPhoto.HasFile Then
-                fup_PrPhoto.SaveAs(Request.MapPath("Image") & "/" & PRICO_name)
+                fup_PrPhoto.SaveAs(Request.MapPath("Image") & "/" & photoName)
             End If
         End If
 
@@ -118,7 +112,7 @@ Public Class EditProfile
         myCommand2.Parameters.AddWithValue("@f5", tb_PrEmail.Text)
         myCommand2.Parameters.AddWithValue("@f6", tb_PrBio.Text)
         If fup_PrPhoto.HasFile Then
-            myCommand2.Parameters.AddWithValue("@f7", "Image/" & PRICO_name)
+            myCommand2.Parameters.AddWithValue("@f7", "Image/" & photoName)
         End If
         myCommand2.Parameters.AddWithValue("@f8", User.Identity.Name)
         myConnection2.Open()

@@ -38,7 +38,6 @@ Public Class Profile
 
             'SET DEFAULT PROFILE STAT VALUES
             'GET USER ACTIVITY (COMMENTS, RECIPES, RATINGS) FOR STATS SUMMARY. 
-            Dim userPicptr As String = ""
             Dim dbConn As OleDbConnection
             Dim dbQueryString As String
             Dim objDbData As OleDbDataReader
@@ -71,11 +70,6 @@ Public Class Profile
                 If Not IsDBNull(objDbData.Item("USER_DOB")) Then tb_PrDOB.Text = objDbData.Item("USER_DOB")
                 If Not IsDBNull(objDbData.Item("USER_EMAIL")) Then tb_PrEmail.Text = objDbData.Item("USER_EMAIL")
                 If Not IsDBNull(objDbData.Item("USER_BIO")) Then tb_PrBio.Text = objDbData.Item("USER_BIO")
-                If Not IsDBNull(objDbData.Item("USER_PHOTO")) Then
-                    'SET THE PICTURE. THIS PICTURE REQUIRES A SERVER SIDE REFRENCE BEACUSE IT IS STORED IN THE DB.
-                    userPicptr = objDbData.Item("USER_PHOTO")
-
-                End If
             End If
 
             'CLOSE DB OBJECTS.
@@ -208,13 +202,10 @@ Public Class Profile
         'ENSURE THE FILE NAME IS EMPTY. IT IS ONLY USED IN THE UPDATE STATEMENT WHEN A PHOTO IS UPLOADED.
         Dim fileToSaveName As String = ""
         If fup_PrPhoto.HasFile Then
-            'SET THE FILE GUID
-            Dim fileToSaveNameGUID As New Guid()
-            fileToSaveNameGUID = Guid.NewGuid()
             ' A new GUID per upload keeps files from overwriting each other. The name is the
             ' 36-character hyphenated GUID plus ".jpg", and the extension is always .jpg whatever
             ' was uploaded.
-            fileToSaveName = fileToSaveNameGUID.ToString() & ".jpg"
+            fileToSaveName = Guid.NewGuid().ToString() & ".jpg"
 
             'CHECK THE FILE HAS FASSED VALIDATION BEFOR SAVING
             If fup_PrPhoto.HasFile Then
