@@ -33,17 +33,17 @@ Public Class _Default
         connection.Close()
         connection.Dispose()
 
-        Dim strArray() As String = srcarr.Split(New Char() {","c})
+        Dim srcArray() As String = srcarr.Split(New Char() {","c})
         Dim nameArray() As String = namearr.Split(New Char() {ControlChars.NullChar})
         Dim idArray() As String = idarr.Split(New Char() {","c})
         ' With fewer than five recipes, the banner's other places stay empty.
-        ReDim Preserve strArray(4), nameArray(4), idArray(4)
+        ReDim Preserve srcArray(4), nameArray(4), idArray(4)
 
-        bnrImage1.ImageUrl = strArray(0)
-        bnrImage2.ImageUrl = strArray(1)
-        bnrImage3.ImageUrl = strArray(2)
-        bnrImage4.ImageUrl = strArray(3)
-        bnrImage5.ImageUrl = strArray(4)
+        bnrImage1.ImageUrl = srcArray(0)
+        bnrImage2.ImageUrl = srcArray(1)
+        bnrImage3.ImageUrl = srcArray(2)
+        bnrImage4.ImageUrl = srcArray(3)
+        bnrImage5.ImageUrl = srcArray(4)
 
 
         bnrImage1.ToolTip = nameArray(0)

@@ -13,14 +13,13 @@ Public Class DeleteRecipe
             referrersite = Request.UrlReferrer.ToString()
         End If
 
-        Dim short_rec_id As String
-        short_rec_id = Request.QueryString("ID")
+        Dim rec_id As String = Request.QueryString("ID")
 
         ' ====== ONLY THE RECIPE'S COOK OR AN ADMINISTRATOR DELETES IT =====
         Dim myConnection7 As OleDbConnection = New OleDbConnection( _
         System.Configuration.ConfigurationManager.ConnectionStrings("recipeConnectionString").ConnectionString)
         Dim myCommand7 As OleDbCommand = New OleDbCommand("SELECT * FROM RECIPE WHERE REC_ID=@f1 AND USER_ID IN (SELECT PROFILE_ID FROM PROFILE WHERE USER_UNAME=@f2)", myConnection7)
-        myCommand7.Parameters.AddWithValue("@f1", short_rec_id)
+        myCommand7.Parameters.AddWithValue("@f1", rec_id)
         myCommand7.Parameters.AddWithValue("@f2", User.Identity.Name)
         myConnection7.Open()
         Dim isCook As Boolean = myCommand7.ExecuteReader().HasRows
@@ -41,7 +40,7 @@ Public Class DeleteRecipe
         mysqlA = "DELETE from GALLERY where RECIPE_ID=@f1 "
         myCommand = New OleDbCommand(mysqlA, myConnection)
         myCommand.CommandType = CommandType.Text
-        myCommand.Parameters.AddWithValue("@f1", short_rec_id)
+        myCommand.Parameters.AddWithValue("@f1", rec_id)
 
         myConnection.Open()
         myCommand.ExecuteNonQuery()
@@ -59,7 +58,7 @@ Public Class DeleteRecipe
         mysqlA1 = "DELETE from COMMENT where REC_ID=@f1 "
         myCommand1 = New OleDbCommand(mysqlA1, myConnection1)
         myCommand1.CommandType = CommandType.Text
-        myCommand1.Parameters.AddWithValue("@f1", short_rec_id)
+        myCommand1.Parameters.AddWithValue("@f1", rec_id)
 
         myConnection1.Open()
         myCommand1.ExecuteNonQuery()
@@ -76,7 +75,7 @@ Public Class DeleteRecipe
         mysqlA6 = "DELETE from RECIPEVIEWED where RECIPE_ID=@f1 "
         myCommand6 = New OleDbCommand(mysqlA6, myConnection6)
         myCommand6.CommandType = CommandType.Text
-        myCommand6.Parameters.AddWithValue("@f1", short_rec_id)
+        myCommand6.Parameters.AddWithValue("@f1", rec_id)
 
         myConnection6.Open()
         myCommand6.ExecuteNonQuery()
@@ -93,7 +92,7 @@ Public Class DeleteRecipe
         mysqlA5 = "DELETE from RATING where RECIPE_ID=@f1 "
         myCommand5 = New OleDbCommand(mysqlA5, myConnection5)
         myCommand5.CommandType = CommandType.Text
-        myCommand5.Parameters.AddWithValue("@f1", short_rec_id)
+        myCommand5.Parameters.AddWithValue("@f1", rec_id)
 
         myConnection5.Open()
         myCommand5.ExecuteNonQuery()
@@ -110,7 +109,7 @@ Public Class DeleteRecipe
         mysqlA2 = "DELETE from INGREDIENT where REC_ID=@f1 "
         myCommand2 = New OleDbCommand(mysqlA2, myConnection2)
         myCommand2.CommandType = CommandType.Text
-        myCommand2.Parameters.AddWithValue("@f1", short_rec_id)
+        myCommand2.Parameters.AddWithValue("@f1", rec_id)
 
         myConnection2.Open()
         myCommand2.ExecuteNonQuery()
@@ -127,7 +126,7 @@ Public Class DeleteRecipe
         mysqlA3 = "DELETE from RECIPE_TAG where REC_ID=@f1 "
         myCommand3 = New OleDbCommand(mysqlA3, myConnection3)
         myCommand3.CommandType = CommandType.Text
-        myCommand3.Parameters.AddWithValue("@f1", short_rec_id)
+        myCommand3.Parameters.AddWithValue("@f1", rec_id)
 
         myConnection3.Open()
         myCommand3.ExecuteNonQuery()
@@ -145,7 +144,7 @@ Public Class DeleteRecipe
         mysqlA4 = "DELETE from RECIPE where REC_ID=@f1 "
         myCommand4 = New OleDbCommand(mysqlA4, myConnection4)
         myCommand4.CommandType = CommandType.Text
-        myCommand4.Parameters.AddWithValue("@f1", short_rec_id)
+        myCommand4.Parameters.AddWithValue("@f1", rec_id)
 
         myConnection4.Open()
         myCommand4.ExecuteNonQuery()

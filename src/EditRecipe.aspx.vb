@@ -59,8 +59,7 @@ Public Class EditRecipe
 
         'gets recipeID from query string
 
-        Dim recipeID As String = "0"
-        recipeID = Request.QueryString("ID")
+        Dim recipeID As String = Request.QueryString("ID")
 
         'Populates recipe details if page is not postback
 

@@ -78,7 +78,7 @@ Public Class Site
             End If
 
 
-            If System.IO.Path.GetFileName(Me.Request.Url.AbsolutePath.ToString()) = "Profile.aspx" Then
+            If System.IO.Path.GetFileName(Me.Request.Url.AbsolutePath) = "Profile.aspx" Then
                 plc_MenuTags.Visible = False
             ElseIf System.IO.Path.GetFileName(Me.Request.Url.ToString()) <> "EditProfile.aspx" Then
                 plc_MenuTags.Visible = True
